@@ -268,12 +268,8 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Property VMRegSharedDll() As VReg
-    Private Property VMRegUninstall() As VReg
-    Private Property VMRegUninstall2() As VReg
-    Private Property VMRegMSI() As VReg
 
-    Private Sub VMReg1_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMReg1_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMReg1.SearchFound
         On Error Resume Next
 
         ' The label is rewritten only when the counter is 0. With the reset at 20, that is once
@@ -497,7 +493,7 @@ Partial Public Class Form1
             ProgBarName1.Maximum = Maximum
         End If
     End Sub
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         On Error Resume Next
         Button15.Focus()
 
@@ -514,7 +510,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
 
         ' Sorting with ListNotChangeIfLoad at 0 stops ListView1_ItemChecked from rewriting the
         ' counters while rows move. The value is set back to 1 afterwards.
@@ -524,7 +520,7 @@ Partial Public Class Form1
         ListNotChangeIfLoad = 1
 
     End Sub
-    Private Sub ListView1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs)
+    Private Sub ListView1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListView1.ItemCheck
 
         Dim SIOp12 As Integer
 
@@ -561,7 +557,7 @@ SIOp11:
 
 
 
-    Private Sub ListView1_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs)
+    Private Sub ListView1_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles ListView1.ItemChecked
 
         If ListNotChangeIfLoad = 1 Then
 
@@ -574,7 +570,7 @@ SIOp11:
 
     End Sub
 
-    Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
 
         On Error Resume Next
 

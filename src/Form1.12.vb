@@ -1,6 +1,5 @@
 Imports System
 Imports System.Runtime.InteropServices.Marshal
-Imports CoolTrayIcon
 Imports System.Runtime.InteropServices
 Imports System.Security.Cryptography
 Imports System.Security.Cryptography.SHA256
@@ -64,7 +63,6 @@ Partial Public Class Form1
         Return RES
     End Function
 
-    Private Property VMRegCount As VB_CodeArts.VReg
 
     ''' <summary>
     ''' Counts key names other than "*", and value names other than "*" or "ThreadingModel". The
@@ -74,8 +72,8 @@ Partial Public Class Form1
                                        ByVal sKey As String,
                                        ByVal sValueName As String,
                                        ByVal sValue As Object,
-                                       ByVal lFound As VB_CodeArts.VReg.FOUND_WHERE,
-                                       ByVal vType As String)
+                                       ByVal lFound As VReg.FOUND_WHERE,
+                                       ByVal vType As String) Handles VMRegCount.SearchFound
         On Error Resume Next
         If sKey = "*" Then
         Else
@@ -100,26 +98,26 @@ Partial Public Class Form1
         coount = 0
         coount1 = 0
         VMRegCount = Nothing
-        VMRegCount = New VB_CodeArts.VReg
+        VMRegCount = New VReg
         ' Every rootkeys string, known or not, searches HKEY_CLASSES_ROOT.
         Select Case rootkeys
             Case "HKEY_CLASSES_ROOT"
-                VMRegCount.RootKey = VB_CodeArts.VReg.ROOT_KEYS.HKEY_CLASSES_ROOT
+                VMRegCount.RootKey = VReg.ROOT_KEYS.HKEY_CLASSES_ROOT
             Case Else
-                VMRegCount.RootKey = VB_CodeArts.VReg.ROOT_KEYS.HKEY_CLASSES_ROOT
+                VMRegCount.RootKey = VReg.ROOT_KEYS.HKEY_CLASSES_ROOT
         End Select
         ' Only typeds 0 to 2 set search flags here.
         Select Case typeds
             Case 0
-                VMRegCount.SearchFlags = VB_CodeArts.VReg.SEARCH_FLAGS.KEY_NAME
+                VMRegCount.SearchFlags = VReg.SEARCH_FLAGS.KEY_NAME
                 VMRegCount.SearchWithoutKeys = False
                 VMRegCount.SearchWithoutValue = True
             Case 1
-                VMRegCount.SearchFlags = VB_CodeArts.VReg.SEARCH_FLAGS.VALUE_NAME
+                VMRegCount.SearchFlags = VReg.SEARCH_FLAGS.VALUE_NAME
                 VMRegCount.SearchWithoutKeys = True
                 VMRegCount.SearchWithoutValue = False
             Case 2
-                VMRegCount.SearchFlags = VB_CodeArts.VReg.SEARCH_FLAGS.VALUE_NAME
+                VMRegCount.SearchFlags = VReg.SEARCH_FLAGS.VALUE_NAME
                 VMRegCount.SearchWithoutKeys = False
                 VMRegCount.SearchWithoutValue = False
         End Select

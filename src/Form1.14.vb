@@ -55,9 +55,7 @@ Partial Public Class Form1
 
 
         If CheckPLUS = False Then
-            ' The pattern is lower-cased but str is not, so only the spelling "\%lcid%" matches
-            ' here.
-            lenPath = str.IndexOf("\%LCID%".ToLower)
+            lenPath = LCase(str).IndexOf("\%LCID%".ToLower)
             If lenPath > 0 Then
                 strLoKup = Mid(str, 1, lenPath)
                 If InitFileEX2(CorectStr(strLoKup)) Then
@@ -210,7 +208,7 @@ Partial Public Class Form1
     ''' Lists a key when neither its last segment nor its default value resolves. For sKey
     ''' "A\B\{X}", LastIndexOf gives 3 and Right(7 - 3 - 1) gives vSubkey "{X}".
     ''' </summary>
-    Private Sub VMRegExt_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegExt_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegExt.SearchFound
         ' Lookup errors stay inside the handler, so one bad key does not end the search.
         On Error Resume Next
         Dim strVal As String = ""
@@ -247,7 +245,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub VMRegShellEX_COM_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegShellEX_COM_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegShellEX_COM.SearchFound
         On Error Resume Next
         Dim strVal As String = ""
         Dim strVal2 As String
@@ -417,7 +415,7 @@ Partial Public Class Form1
     ''' CLSID. For example, "ContextMenuHandlers\Foo" with default "{X}" passes when CLSID\{X}
     ''' exists.
     ''' </summary>
-    Private Sub VMRegShellEX_COM2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegShellEX_COM2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegShellEX_COM2.SearchFound
         On Error Resume Next
         Dim strVal As String = ""
         Dim strVal2 As String
@@ -508,7 +506,7 @@ Partial Public Class Form1
     ''' A verb key is judged by its Command and DropTarget subkeys. boTouched records whether either
     ''' existed, and only when neither did is the verb key itself checked at the end.
     ''' </summary>
-    Private Sub VMRegShell_COM_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegShell_COM_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegShell_COM.SearchFound
         On Error Resume Next
         Dim strVal As String = ""
         Dim strVal2 As String
@@ -604,7 +602,7 @@ Partial Public Class Form1
     ''' Uses mode 2 of InitOthersRegObect. On failure the key itself is listed; otherwise its direct
     ''' subkeys come back as VMRegTypeLib_COM2 events.
     ''' </summary>
-    Private Sub VMRegTypeLib_COM_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegTypeLib_COM_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegTypeLib_COM.SearchFound
         On Error Resume Next
         Dim strVal As String = ""
         Dim ry As Integer = 0

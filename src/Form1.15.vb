@@ -6,7 +6,7 @@ Imports System.Security.Cryptography
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub VMRegTypeLib_COM2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegTypeLib_COM2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegTypeLib_COM2.SearchFound
 
         ' Any error inside this handler is ignored and execution resumes at the next statement, so
         ' a failing lookup never propagates out of the handler.
@@ -120,7 +120,7 @@ Partial Public Class Form1
     ''' A key named like a class ID is checked against CLSID. Named handler keys are checked by
     ''' their default value or searched one level further.
     ''' </summary>
-    Private Sub VMRegShellEX_FTYPE_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegShellEX_FTYPE_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegShellEX_FTYPE.SearchFound
 
         On Error Resume Next
 
@@ -271,7 +271,7 @@ Partial Public Class Form1
     ''' Checks one handler entry. It is listed only when the key name and the default value both
     ''' fail every lookup below.
     ''' </summary>
-    Private Sub VMRegShellEX_FTYPE2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegShellEX_FTYPE2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegShellEX_FTYPE2.SearchFound
 
         On Error Resume Next
 
@@ -313,7 +313,7 @@ Partial Public Class Form1
     ''' Checks one shell verb through its Command and DropTarget subkeys. Icon 11 marks every shell
     ''' hit in this file.
     ''' </summary>
-    Private Sub VMRegShell_FTYPE_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegShell_FTYPE_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegShell_FTYPE.SearchFound
 
         On Error Resume Next
 

@@ -138,7 +138,7 @@ notstr2:
         End If
         ExpandStr = RegistryValueKind.ExpandString.ToString
         If Trim(ExpandStr) = "" Then
-            MulStr = "ExpandString"
+            ExpandStr = "ExpandString"
         End If
         ' The built-in language is set as entry 0 before GetLanguage fills the list from the
         ' Language folder.

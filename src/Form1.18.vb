@@ -3,7 +3,7 @@ Partial Public Class Form1
 
 #Region "VMReg"
 #Region "CheckAppPath"
-    Private Sub VMRegAppPath_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegAppPath_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegAppPath.SearchFound
         ' With Resume Next, a failing step is passed over, so progress still advances for that
         ' item.
         On Error Resume Next
@@ -21,7 +21,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "CheckStartUP"
-    Private Sub VMRegStartUP_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegStartUP_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegStartUP.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             Me.LabelsName = Me.Label1
@@ -35,7 +35,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "CheckSharedDll"
-    Private Sub VMRegSharedDll_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegSharedDll_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegSharedDll.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             Me.LabelsName = Me.Label1
@@ -54,7 +54,7 @@ Partial Public Class Form1
 #End Region
 #Region "CheckUninstall"
 
-    Private Sub VMRegUninstall_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegUninstall_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegUninstall.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             Me.LabelsName = Me.Label1
@@ -100,7 +100,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Receives the values found by the per-key search started in VMRegUninstall_SearchFound.
     ''' </summary>
-    Private Sub VMRegUninstall2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegUninstall2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegUninstall2.SearchFound
         On Error Resume Next
         If LCase(vType) <> LCase(MulStr) Then
             CheckUninstall(sRootKey, sKey, sValueName, CStr(sValue))
@@ -108,7 +108,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "CheckMSI"
-    Private Sub VMRegMSI_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegMSI_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegMSI.SearchFound
         On Error Resume Next
 
         ' Stores the key at index Mass, then grows the array by one, so one empty slot always
@@ -122,7 +122,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "CheckHistory"
-    Private Sub VMRegHistory_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegHistory_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHistory.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             Me.LabelsName = Me.Label1
@@ -135,7 +135,7 @@ Partial Public Class Form1
         AddValue(1)
     End Sub
 
-    Private Sub VMRegHistoryWithList_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegHistoryWithList_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHistoryWithList.SearchFound
         On Error Resume Next
         Dim Path As String = ""
         Dim Temp As String
@@ -178,7 +178,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub VMRegHistoryWithProgID_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegHistoryWithProgID_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHistoryWithProgID.SearchFound
         On Error Resume Next
         Dim Path As String = ""
 
@@ -197,7 +197,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub VMRegHistoryUserChoice_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegHistoryUserChoice_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHistoryUserChoice.SearchFound
         On Error Resume Next
         Dim Path As String = ""
 
@@ -242,7 +242,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub VMRegHistoryRunMRU_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegHistoryRunMRU_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHistoryRunMRU.SearchFound
         On Error Resume Next
         Dim Path As String = ""
         Dim Temp As String
@@ -278,7 +278,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "CheckStartMenu"
-    Private Sub VMRegStartMenu_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegStartMenu_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegStartMenu.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             Me.LabelsName = Me.Label1
@@ -292,7 +292,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "CheckFont"
-    Private Sub VMRegFont_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegFont_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegFont.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             Me.LabelsName = Me.Label1
@@ -306,7 +306,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "CheckHelp"
-    Private Sub VMRegHelp_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegHelp_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHelp.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             Me.LabelsName = Me.Label1
@@ -322,7 +322,7 @@ Partial Public Class Form1
 #Region "CheckMedia"
 
 
-    Private Sub VMRegMedia_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegMedia_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegMedia.SearchFound
         On Error Resume Next
         ' Unlike the other handlers, the label is updated on every media key.
         Me.LabelsName = Me.Label1
@@ -335,7 +335,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' For each key found, runs a recursive key-name search beneath it in HKEY_CURRENT_USER.
     ''' </summary>
-    Private Sub VMRegMedia1_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegMedia1_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegMedia1.SearchFound
         On Error Resume Next
         VMRegMedia2.RootKey = VReg.ROOT_KEYS.HKEY_CURRENT_USER
         VMRegMedia2.SearchFlags = VReg.SEARCH_FLAGS.KEY_NAME
@@ -347,7 +347,7 @@ Partial Public Class Form1
         VMRegMedia2.DoSearch()
     End Sub
 
-    Private Sub VMRegMedia2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegMedia2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegMedia2.SearchFound
         On Error Resume Next
         Dim Path As String = ""
         Dim Temp As String

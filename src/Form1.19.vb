@@ -9,7 +9,7 @@ Partial Public Class Form1
     ''' pair HKEY_CURRENT_USER with HKEY_LOCAL_MACHINE, 9-12 use the Wow6432Node paths, 7 excludes
     ''' nothing, and 8 searches HKEY_USERS.
     ''' </summary>
-    Private Sub VMRegDeepScan_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegDeepScan_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegDeepScan.SearchFound
         ' With this in effect, an error on any line is ignored and execution goes on with the next
         ' statement.
         On Error Resume Next
@@ -163,7 +163,7 @@ Partial Public Class Form1
     ''' Receives each value found by the nested search. It passes the value to CheckDeepScan unless
     ''' the value's type matches MulStr.
     ''' </summary>
-    Private Sub VMRegDeepScan1_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegDeepScan1_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegDeepScan1.SearchFound
         On Error Resume Next
         ' Both sides are lowercased, so the type comparison ignores case.
         If LCase(vType) = LCase(MulStr) Then

@@ -60,7 +60,11 @@ Partial Public Class Form1
                                     Call DelRegKeys(ShortKeyOneBackSlash(RegInSSource, 0), True)
                                 End If
                         End Select
-                        RegInSFolder = GetRegValue(RegistryHive.ClassesRoot, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text, "ShellFolder", HelpWordsL)
+                        ' The entry's own key runs from HKEY_CLASSES_ROOT down to the name in SubItems(0),
+                        ' e.g. CLSID\{X} for HKEY_CLASSES_ROOT\CLSID\{X}\Implemented Categories\{Y}.
+                        Dim Key10 As String = Mid(AutoScanErrInitCheck.Items(SelItemCountP).SubItems(2).Text, Len("HKEY_CLASSES_ROOT\") + 1)
+                        Key10 = Strings.Left(Key10, InStr(LCase(Key10), "\" & LCase(AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text)) + Len(AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text))
+                        RegInSFolder = GetRegValue(RegistryHive.ClassesRoot, Key10, "ShellFolder", HelpWordsL)
                         Dim RegInSFolder2 As String
                         ' A nonzero HelpWordsL after GetRegValue means the read value is not used.
                         ' The fixed text goes into the CLSID probe in its place.
@@ -69,7 +73,7 @@ Partial Public Class Form1
                         Else
                             RegInSFolder2 = "Dorretro.com: Welcome :)"
                         End If
-                        RegInSFolder = GetRegValue(RegistryHive.ClassesRoot, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text, "Source Filter", HelpWordsL)
+                        RegInSFolder = GetRegValue(RegistryHive.ClassesRoot, Key10, "Source Filter", HelpWordsL)
                         Dim RegInSSource2 As String
                         If HelpWordsL = 0 Then
                             RegInSSource2 = RegInSFolder
@@ -79,26 +83,26 @@ Partial Public Class Form1
                         ' VB's Or does not short-circuit, so every InitKey probe runs. If any
                         ' listed subkey or either CLSID lookup exists, the SubItems(0) key is
                         ' kept, and it is deleted only when all probes are false.
-                        If InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\InprocServer32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\InprocServer") Or _
-                            InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\DefaultIcon") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\Shell") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\shellex") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\ToolboxBitmap32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\TypeLib") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\PropertySheetHandlers") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\DropHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\IconHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\LocalServer32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\DragDropHandlers") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\ProxyStubClsid32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\ProxyStubClsid") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\Implemented Categories") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\ExtendedErrors") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\0") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\HELPDIR") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\LocalServer") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\Required Categories") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\AsynchronousInterface") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\SynchronousInterface") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\InprocHandler32") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\InprocHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\AutoTreatAs") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\TreatAs") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\AutoConvertTo") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\Forward") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\BaseInterface") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\SupportedExtension") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\PersistentHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\OpenWithProgids") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\OpenWithList") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\CurVer") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\Extensions") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\protocol") Or _
-                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text & "\protocol") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, "CLSID\" & RegInSFolder2) _
+                        If InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\InprocServer32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\InprocServer") Or _
+                            InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\DefaultIcon") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\Shell") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\shellex") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\ToolboxBitmap32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\TypeLib") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\PropertySheetHandlers") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\DropHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\IconHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\LocalServer32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\DragDropHandlers") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\ProxyStubClsid32") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\ProxyStubClsid") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\Implemented Categories") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\ExtendedErrors") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\0") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\HELPDIR") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\LocalServer") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\Required Categories") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\AsynchronousInterface") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\SynchronousInterface") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\InprocHandler32") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\InprocHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\AutoTreatAs") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\TreatAs") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\AutoConvertTo") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\Forward") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\BaseInterface") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\SupportedExtension") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\PersistentHandler") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\OpenWithProgids") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\OpenWithList") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\CurVer") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\Extensions") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\protocol") Or _
+                           InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, Key10 & "\protocol") Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, "CLSID\" & RegInSFolder2) _
                            Or InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, "CLSID\" & RegInSSource2) Then
                         Else
                             ' A blank name, "ftp" or "Wow6432Node\ftp" is never deleted here. The
                             ' test trims the name and ignores case.
-                            If Trim(AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text) = "" Or LCase(Trim(AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text)) = LCase("ftp") Or LCase(Trim(AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text)) = LCase("Wow6432Node\ftp") Then
+                            If Trim(Key10) = "" Or LCase(Trim(Key10)) = LCase("ftp") Or LCase(Trim(Key10)) = LCase("Wow6432Node\ftp") Then
                             Else
-                                Call DelRegKeys(AutoScanErrInitCheck.Items(SelItemCountP).SubItems(0).Text, True)
+                                Call DelRegKeys("HKEY_CLASSES_ROOT\" & Key10, True)
                             End If
                         End If
                     Case 11

@@ -221,15 +221,8 @@ Partial Public Class Form1
                 Else
                     ProgressBar4.PerformStep()
                 End If
+                ListView3.Items.RemoveByKey(ManualSoftInitCheck.Items(SIntFJ).Name)
                 ManualSoftInitCheck.Items.RemoveAt(SIntFJ)
-            End If
-            ' ListView3 rows are matched to ManualSoftInitCheck rows by position, so its checked
-            ' row is removed at the same index; the Count check skips indices past the end of
-            ' ListView3.
-            If ListView3.Items.Count > SIntFJ Then
-                If ListView3.Items(SIntFJ).Checked = True Then
-                    ListView3.Items.RemoveAt(SIntFJ)
-                End If
             End If
         Next SIntFJ
         Exit Function
@@ -299,7 +292,7 @@ Partial Public Class Form1
 #End Region
 
 
-    Private Sub LinkLabel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel3.Click
         On Error Resume Next
         ' The tab in view is saved before CurrentTabView is set to 100 for the duration of the
         ' dialog.
@@ -413,7 +406,7 @@ Partial Public Class Form1
         ListView9.PerformLayout()
     End Function
 
-    Private Sub ScanButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ScanButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScanButton.Click
         On Error Resume Next
         ScanButton.Focus()
         saveBackUpinOneF = 0

@@ -419,7 +419,7 @@ Partial Public Class Form1
         NowAutoScanRun = False
     End Sub
 
-    Private Sub LinkLabel4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabel4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel4.Click
         ' Form16 is shown modally and disposed once it closes. The next use of the default Form16
         ' instance gets a new form.
         Form16.ShowDialog(Me)

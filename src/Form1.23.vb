@@ -8,7 +8,7 @@ Partial Public Class Form1
     ''' In mode 1 only accepted keys produce further searches. In mode 0 only rejected keys add
     ''' rows. Accepted keys in mode 0 and rejected keys in mode 1 add nothing.
     ''' </summary>
-    Private Sub VMRegSoftwareKeySet_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegSoftwareKeySet_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegSoftwareKeySet.SearchFound
         Dim itemOut As String
         Dim groupOut As String
         Dim subkey As String
@@ -156,7 +156,7 @@ Partial Public Class Form1
     ''' after the first backslash and column 1 the rest of the path. subkey holds the hive label,
     ''' not a key name.
     ''' </summary>
-    Private Sub VMRegSoftwareKeySet2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegSoftwareKeySet2_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegSoftwareKeySet2.SearchFound
         Dim itemOut As String
         Dim groupOut As String
         Dim subkeyTREE As String
@@ -232,7 +232,7 @@ Partial Public Class Form1
     ''' Lists one startup value per row: value name, command and hive\last key. The Wow6432Node
     ''' prefix only tags the row; the path is not rewritten here.
     ''' </summary>
-    Private Sub VMRegStartUPRunKey_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegStartUPRunKey_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegStartUPRunKey.SearchFound
         Dim subkeyTREE As String
         Dim subkey As String = ""
         Dim KeyFileValue As String

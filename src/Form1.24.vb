@@ -9,7 +9,7 @@ Partial Public Class Form1
     ''' VirtualLVUninstallM. On Error Resume Next skips any failing statement, so a missing or
     ''' unreadable value leaves its variable at the default set above.
     ''' </summary>
-    Private Sub VMRegUnistallManagers_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegUnistallManagers_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegUnistallManagers.SearchFound
         On Error Resume Next
         Dim DisplayIconPath As String = ""
         Dim GetValue As String
@@ -408,8 +408,8 @@ Partial Public Class Form1
             ' The record is eleven fields joined by the separator: icon index, name, publisher,
             ' uninstall command, date, formatted size, version, raw size, sSybs, full key path and
             ' Count - 1. Count is read before Add, so the first record stores -1 and the second
-            ' stores 0.
-            VirtualLVUninstallM.Add((NomPosition).ToString & "-.-+/‡¦‡\+-.-" & NaIme & "-.-+/‡¦‡\+-.-" & Pabusher & "-.-+/‡¦‡\+-.-" & PathOuns & "-.-+/‡¦‡\+-.-" & Sdate & "-.-+/‡¦‡\+-.-" & Ssize & "-.-+/‡¦‡\+-.-" & Sversion & "-.-+/‡¦‡\+-.-" & Scpath & "-.-+/‡¦‡\+-.-" & sSybs & "-.-+/‡¦‡\+-.-" & sRootKey & "\" & sKey & "-.-+/‡¦‡\+-.-" & VirtualLVUninstallM.Count - 1)
+            ' stores 0. The full key path is also the record's key in the collection.
+            VirtualLVUninstallM.Add((NomPosition).ToString & "-.-+/‡¦‡\+-.-" & NaIme & "-.-+/‡¦‡\+-.-" & Pabusher & "-.-+/‡¦‡\+-.-" & PathOuns & "-.-+/‡¦‡\+-.-" & Sdate & "-.-+/‡¦‡\+-.-" & Ssize & "-.-+/‡¦‡\+-.-" & Sversion & "-.-+/‡¦‡\+-.-" & Scpath & "-.-+/‡¦‡\+-.-" & sSybs & "-.-+/‡¦‡\+-.-" & sRootKey & "\" & sKey & "-.-+/‡¦‡\+-.-" & VirtualLVUninstallM.Count - 1, sRootKey & "\" & sKey)
         End If
     End Sub
     ''' <summary>
@@ -462,12 +462,12 @@ Partial Public Class Form1
                 ListView5.Left = 0
                 ListView5.Width = TabPage8.Width - 1
         End Select
-        ' The choice is written to the settings file only when JoyoProgLoadComplete is 7, so calls
+        ' The choice is written to the settings file only when CydetraProgLoadComplete is 7, so calls
         ' made before that leave the saved view unchanged.
-        If JoyoProgLoadComplete = 7 Then Iniwork.writeINI(AppPath() & ConfPatch, "Uninstall", "View", views.ToString, False)
+        If CydetraProgLoadComplete = 7 Then Iniwork.writeINI(AppPath() & ConfPatch, "Uninstall", "View", views.ToString, False)
         ResizedForm()
     End Function
-    Private Sub ListView5_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView5_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView5.ColumnClick
         Sorters.LVSorts(ListView5, ListView5.Columns(e.Column), e.Column)
     End Sub
 
@@ -475,7 +475,7 @@ Partial Public Class Form1
     ''' Opens regedit at the selected entry's key. Regedit reads LastKey only when it starts, so a
     ''' running instance is closed first.
     ''' </summary>
-    Private Sub ListView5_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListView5_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView5.MouseDoubleClick
         On Error Resume Next
         Dim SProc As Process() = Process.GetProcessesByName("regedit")
         For Each SP As Process In SProc
@@ -495,7 +495,7 @@ Partial Public Class Form1
         Process.Start("regedit.exe")
 
     End Sub
-    Private Sub ListView5_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ListView5_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView5.SelectedIndexChanged
         UninstalllCheckSel()
     End Sub
     ''' <summary>
@@ -523,7 +523,7 @@ Partial Public Class Form1
     ''' Drops list entries whose registry key no longer exists, for example after an uninstaller has
     ''' run.
     ''' </summary>
-    Private Sub Timer2_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
         On Error Resume Next
         Dim i As Integer = 0
         Dim Root As String = ""
@@ -537,9 +537,9 @@ Partial Public Class Form1
                 Select Case LCase(Root)
                     Case LCase("HKEY_LOCAL_MACHINE")
                         If InitKey(ERegistryPossibleRoots.HKEY_LOCALE_MACHINE, Path) = False Then
-                            ' SubItems(0).Tag is used as the key of the matching
+                            ' The item's Name, the full key path, is the key of the matching
                             ' VirtualLVUninstallM record, so the data and the view stay in step.
-                            VirtualLVUninstallM.Remove(ListView5.Items(i).SubItems(0).Tag)
+                            VirtualLVUninstallM.Remove(ListView5.Items(i).Name)
                             ListView5.Items(i).Remove()
                             ' Switching AutoArrange on and off makes the view lay out the
                             ' remaining items again.
@@ -553,7 +553,7 @@ Partial Public Class Form1
                         End If
                     Case LCase("HKEY_CURRENT_USER")
                         If InitKey(ERegistryPossibleRoots.HKEY_CURRENT_USER, Path) = False Then
-                            VirtualLVUninstallM.Remove(ListView5.Items(i).SubItems(0).Tag)
+                            VirtualLVUninstallM.Remove(ListView5.Items(i).Name)
                             ListView5.Items(i).Remove()
                             ListView5.AutoArrange = True
                             ListView5.AutoArrange = False
@@ -565,7 +565,7 @@ Partial Public Class Form1
             End If
         Next
     End Sub
-    Private Sub Button25_Click(sender As Object, e As EventArgs)
+    Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
         Button25.Focus()
         If ListView5.SelectedItems.Count = 1 Then
             Me.Focus()
@@ -583,7 +583,7 @@ Partial Public Class Form1
             End Try
         End If
     End Sub
-    Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs) Handles TextBox2.TextChanged
         ' While NowIsGetUnistal is 7, text changes do not rebuild the list.
         If NowIsGetUnistal = 7 Then Exit Sub
         WorkUnistalShow()

@@ -43,7 +43,7 @@ Partial Public Class Form1
     ''' and the ComboBox4 filter. The same logic appears in ComboBox4_SelectedIndexChanged, so the
     ''' two copies must stay in step.
     ''' </summary>
-    Private Sub TextBox3_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox3_TextChanged(sender As Object, e As EventArgs) Handles TextBox3.TextChanged
         Dim i As Integer
         Dim TempListViewSoftFind(4) As String
         ' The flag stays 1 only while ListView3 is being rebuilt and returns to 0 at the end.
@@ -70,8 +70,7 @@ Partial Public Class Form1
                     ' matches every item because InStr returns 1 for an empty search string.
                     If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                 InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                        ' Column 3 serves twice: as the image index and as the checked-state code
-                        ' tested in cases 1 and 2. It must therefore hold an integer string such
+                        ' Column 3 is the image index. It must therefore hold an integer string such
                         ' as "0" or "1"; any other text makes Convert.ToInt32 throw.
                         ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                         ' The argument to SubItems.Add only becomes the initial text, which is
@@ -97,9 +96,8 @@ Partial Public Class Form1
                     TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                     If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                 InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                        ' Only items whose column 3 is exactly "1" pass here. In case 2 only "0"
-                        ' passes.
-                        If LCase(TempListViewSoftFind(3)) = LCase("1") Then
+                        ' Only checked items pass here. In case 2 only unchecked ones pass.
+                        If ManualSoftInitCheck.Items(i).Checked Then
                             ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)
@@ -119,7 +117,7 @@ Partial Public Class Form1
                     TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                     If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                 InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                        If LCase(TempListViewSoftFind(3)) = LCase("0") Then
+                        If Not ManualSoftInitCheck.Items(i).Checked Then
                             ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)
@@ -137,7 +135,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button31_Click(sender As Object, e As EventArgs)
+    Private Sub Button31_Click(sender As Object, e As EventArgs) Handles Button31.Click
         On Error Resume Next
         Select Case TabControl1.SelectedIndex
             Case 3 'вкладка 4, радел ручной установки софта
@@ -154,7 +152,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox4.SelectedIndexChanged
         Dim i As Integer
         Dim TempListViewSoftFind(4) As String
         ManualSoftListLoadCoplete = 1
@@ -192,7 +190,7 @@ Partial Public Class Form1
                         TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                         If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                     InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                            If LCase(TempListViewSoftFind(3)) = LCase("1") Then
+                            If ManualSoftInitCheck.Items(i).Checked Then
                                 ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)
@@ -212,7 +210,7 @@ Partial Public Class Form1
                         TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                         If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                     InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                            If LCase(TempListViewSoftFind(3)) = LCase("0") Then
+                            If Not ManualSoftInitCheck.Items(i).Checked Then
                                 ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)
@@ -230,25 +228,25 @@ Partial Public Class Form1
         ManualSoftListLoadCoplete = 0
     End Sub
 
-    Private Sub ScanButton_GotFocus(sender As Object, e As EventArgs)
+    Private Sub ScanButton_GotFocus(sender As Object, e As EventArgs) Handles ScanButton.GotFocus
         ' Focus is handed on to Label2 and then to ToolStrip1 as soon as the button receives it.
         Label2.Focus()
         ToolStrip1.Focus()
     End Sub
 
-    Private Sub ScanButton_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub ScanButton_MouseDown(sender As Object, e As MouseEventArgs) Handles ScanButton.MouseDown
         ScanButton.BackgroundImage = GlobalVar.BtnNormal
     End Sub
 
-    Private Sub ScanButton_MouseHover(sender As Object, e As EventArgs)
+    Private Sub ScanButton_MouseHover(sender As Object, e As EventArgs) Handles ScanButton.MouseHover
         ScanButton.BackgroundImage = GlobalVar.BtnMove
     End Sub
 
-    Private Sub ScanButton_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub ScanButton_MouseLeave(sender As Object, e As EventArgs) Handles ScanButton.MouseLeave
         ScanButton.BackgroundImage = GlobalVar.BtnNormal
     End Sub
 
-    Private Sub ScanButton_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub ScanButton_MouseMove(sender As Object, e As MouseEventArgs) Handles ScanButton.MouseMove
         ' The hover image is shown only when no mouse button is held, so the image set by
         ' MouseDown stays while the button is pressed. MouseHover has no such check.
         If Control.MouseButtons = Windows.Forms.MouseButtons.None Then
@@ -256,15 +254,15 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button15_GotFocus(sender As Object, e As EventArgs)
+    Private Sub Button15_GotFocus(sender As Object, e As EventArgs) Handles Button15.GotFocus
         Label2.Focus()
     End Sub
 
-    Private Sub Button15_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub Button15_MouseDown(sender As Object, e As MouseEventArgs) Handles Button15.MouseDown
         Button15.BackgroundImage = My.Resources.bt2a
     End Sub
 
-    Private Sub Button15_MouseHover(sender As Object, e As EventArgs)
+    Private Sub Button15_MouseHover(sender As Object, e As EventArgs) Handles Button15.MouseHover
         ' The hover image bt2b appears only when JButtState1 is 1. MouseDown and MouseLeave always
         ' restore bt2a.
         If JButtState1 = 1 Then
@@ -272,11 +270,11 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button15_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub Button15_MouseLeave(sender As Object, e As EventArgs) Handles Button15.MouseLeave
         Button15.BackgroundImage = My.Resources.bt2a
     End Sub
 
-    Private Sub Button15_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub Button15_MouseMove(sender As Object, e As MouseEventArgs) Handles Button15.MouseMove
         If JButtState1 = 1 Then
             If Control.MouseButtons = Windows.Forms.MouseButtons.None Then
                 Button15.BackgroundImage = My.Resources.bt2b
@@ -284,7 +282,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Timer3_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer3_Tick(sender As Object, e As EventArgs) Handles Timer3.Tick
         On Error Resume Next
         ' CurrentSearchCategory 0 to 11 maps to PictureBox19 to PictureBox30 in order, so category
         ' 4 blinks PictureBox23. Any other value changes nothing.
@@ -390,7 +388,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub Button25_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub Button25_MouseDown(sender As Object, e As MouseEventArgs) Handles Button25.MouseDown
         ' Button25 reacts to press and hover only when exactly one item is selected in ListView5.
         ' MouseLeave resets the image regardless of selection.
         If ListView5.SelectedItems.Count = 1 Then
@@ -398,17 +396,17 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button25_MouseHover(sender As Object, e As EventArgs)
+    Private Sub Button25_MouseHover(sender As Object, e As EventArgs) Handles Button25.MouseHover
         If ListView5.SelectedItems.Count = 1 Then
             Button25.BackgroundImage = GlobalVar.BtnMove
         End If
     End Sub
 
-    Private Sub Button25_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub Button25_MouseLeave(sender As Object, e As EventArgs) Handles Button25.MouseLeave
         Button25.BackgroundImage = GlobalVar.BtnNormal
     End Sub
 
-    Private Sub Button25_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub Button25_MouseMove(sender As Object, e As MouseEventArgs) Handles Button25.MouseMove
         If ListView5.SelectedItems.Count = 1 Then
             ' As with ScanButton, the hover image is not applied while a mouse button is held
             ' down.

@@ -740,7 +740,7 @@ Partial Public Class Form1
                             VMRegHistoryFind.RootKey = VReg.ROOT_KEYS.HKEY_CURRENT_USER
                             VMRegHistoryFind.SearchFlags = VReg.SEARCH_FLAGS.AllSubKeysValues
                             VMRegHistoryFind.SubKey = "Software\WinRAR\DialogEditHistory\ExtrPath"
-                            VMRegHistoryFind.SearchString = "Find"
+                            VMRegHistoryFind.SearchString = ""
                             VMRegHistoryFind.RecurseSearch = False
                             VMRegHistoryFind.SearchWithoutKeys = True
                             VMRegHistoryFind.SearchWithoutValue = False

@@ -6,7 +6,7 @@ Imports Microsoft.VisualBasic.FileIO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub VMRegHistoryFind_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String)
+    Private Sub VMRegHistoryFind_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHistoryFind.SearchFound
         On Error Resume Next
         ' Results whose value name and value are both "*" are not listed.
         If sValueName = "*" And sValue = "*" Then GoTo labelimg666f4353
@@ -32,7 +32,7 @@ Partial Public Class Form1
         End If
 labelimg666f4353:
     End Sub
-    Private Sub Button39_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button39_Click(sender As System.Object, e As System.EventArgs) Handles Button39.Click
         On Error Resume Next
         Button39.Focus()
         ' No scan or cleanup happens unless jb7(0) equals "147". Otherwise only a message is
@@ -63,20 +63,20 @@ labelimg666f4353:
         ToolStrip1.Focus()
 label83239969203939C:
     End Sub
-    Private Sub Button39_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub Button39_GotFocus(sender As Object, e As System.EventArgs) Handles Button39.GotFocus
         ' Focus is passed on to the tab page, so the button does not keep it.
         TabPage2.Focus()
     End Sub
-    Private Sub Button39_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Button39_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Button39.MouseDown
         Button39.BackgroundImage = BtnNormal
     End Sub
-    Private Sub Button39_MouseHover(sender As Object, e As System.EventArgs)
+    Private Sub Button39_MouseHover(sender As Object, e As System.EventArgs) Handles Button39.MouseHover
         If NowIsDelFile = 0 Then Button39.BackgroundImage = BtnMove
     End Sub
-    Private Sub Button39_MouseLeave(sender As Object, e As System.EventArgs)
+    Private Sub Button39_MouseLeave(sender As Object, e As System.EventArgs) Handles Button39.MouseLeave
         Button39.BackgroundImage = BtnNormal
     End Sub
-    Private Sub Button39_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Button39_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Button39.MouseMove
         ' The hover image is applied only with no mouse button held, so the normal image set on
         ' MouseDown stays while pressed.
         If NowIsDelFile = 0 Then If Control.MouseButtons = MouseButtons.None Then Button39.BackgroundImage = BtnMove
@@ -222,7 +222,7 @@ labelimg666f4500bxe:
         Label26.Visible = False
 label83239A74120389A:
     End Sub
-    Private Sub ListView1_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListView1_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseUp
         If ListView1.SelectedItems.Count <> 1 Then GoTo label8323384543892AD
         If e.Button <> MouseButtons.Right Then GoTo label8323384543892AD
         ' Each ignore option is hidden when the column it would add is blank. The menu opens only
@@ -233,9 +233,9 @@ label83239A74120389A:
         ContextMenuStrip1.Show(ListView1, New Point(e.X, e.Y))
 label8323384543892AD:
     End Sub
-    Private Sub ListView1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub ListView1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ListView1.SelectedIndexChanged
     End Sub
-    Private Sub ToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem2.Click
         If ListView1.SelectedItems.Count = 1 Then
         ' The kind code passed to AddInIgnore is "1" for the third column, "3" for the second
         ' column and "2" for the item text.
@@ -246,15 +246,15 @@ label8323384543892AD:
     ''' These handlers read SelectedItems(0) without a count check. They rely on the menu being
     ''' shown only for a single selection.
     ''' </summary>
-    Private Sub ToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem4.Click
         AddInIgnore(AppPath() & "Data\RegIgnore.joyo", ListView1.SelectedItems(0).SubItems(1).Text, "3", False, True, 0)
     End Sub
-    Private Sub ToolStripMenuItem3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem3_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem3.Click
         AddInIgnore(AppPath() & "Data\RegIgnore.joyo", ListView1.SelectedItems(0).Text, "2", False, True, 0)
     End Sub
-    Private Sub TabControl1_Click(sender As Object, e As System.EventArgs)
-        ' Tab clicks are ignored until JoyoProgLoadComplete reaches 7.
-        If JoyoProgLoadComplete <> 7 Then GoTo labelimg666f4YT47649
+    Private Sub TabControl1_Click(sender As Object, e As System.EventArgs) Handles TabControl1.Click
+        ' Tab clicks are ignored until CydetraProgLoadComplete reaches 7.
+        If CydetraProgLoadComplete <> 7 Then GoTo labelimg666f4YT47649
         PreTabView = CurrentTabView
         ' This value is overwritten by every case below except those for indexes 0 to 6 that do
         ' not match.
@@ -327,7 +327,7 @@ label8323384543892AD:
                 ' (value 7) and the collection is still empty.
                 If ItelectModeIsWork = 7 Or RefreshIsWork = 7 Then
                 Else
-                    If VirtualLVUninstallM.Count > 0 Then
+                    If VirtualLVUninstallM IsNot Nothing AndAlso VirtualLVUninstallM.Count > 0 Then
                     Else
                         TextBox2.Text = ""
                         TextBox2.Enabled = False
@@ -363,9 +363,11 @@ label8323384543892AD:
                 PreTabView = CurrentTabView
                 CurrentTabView = 6
         End Select
+        ' The toolbar shows the buttons of the page now open.
+        SetCTRL(TabControl1.SelectedIndex)
 labelimg666f4YT47649:
     End Sub
-    Private Sub LinkLabel6_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub LinkLabel6_Click(sender As System.Object, e As System.EventArgs) Handles LinkLabel6.Click
         On Error Resume Next
         Start1Click()
     End Sub

@@ -291,18 +291,18 @@ Partial Public Class Form1
         End If
     End Function
 
-    Private Sub LinkLabel6_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel6_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel6.LinkClicked
 
     End Sub
     ''' <summary>
     ''' Rebuilds ListView5 for a view mode. 0 shows all entries, 1 hides system components and
     ''' Microsoft entries, 2 hides only system components, and 3 hides only Microsoft entries. The
-    ''' two menu checks mark which groups are shown. Nothing happens until JoyoProgLoadComplete is
+    ''' two menu checks mark which groups are shown. Nothing happens until CydetraProgLoadComplete is
     ''' 7.
     ''' </summary>
     Private Function SetShowAppUnistall(views As Integer) As Integer
 
-        If JoyoProgLoadComplete = 7 Then
+        If CydetraProgLoadComplete = 7 Then
             ' Leaving here, before SuspendLayout and BeginUpdate, keeps those calls paired with
             ' the End calls below. No return value is ever set, so the function returns 0.
             If VirtualLVUninstallM Is Nothing Then Exit Function
@@ -442,7 +442,7 @@ ls3:
             UninstalllCheckSel()
         End If
     End Function
-    Private Sub ComboBox10_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox10_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox10.DropDownClosed
         ToolStrip1.Focus()
     End Sub
 
@@ -450,16 +450,16 @@ ls3:
     ''' Rebuilds ListView1 from AutoScanErrInitCheck, which holds every found error. Index 0 shows
     ''' all entries. Index n shows only entries whose category (SubItems(4), also used as image
     ''' index) is n + 1, so index 2 shows category 3. Nothing is rebuilt if the store is Nothing or
-    ''' JoyoProgLoadComplete is not 7.
+    ''' CydetraProgLoadComplete is not 7.
     ''' </summary>
-    Private Sub ComboBox10_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox10_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox10.SelectedIndexChanged
         Dim i As Integer
         Dim ScanAutoResInfo(5) As String
         ' Set for the whole call and cleared at the end, even when the guards below skip the
         ' rebuild.
         AutoScanErrListLoadCoplete = 1
         If AutoScanErrInitCheck IsNot Nothing Then
-            If JoyoProgLoadComplete = 7 Then
+            If CydetraProgLoadComplete = 7 Then
                 ListView1.Items.Clear()
                 ListView1.SuspendLayout()
                 ListView1.BeginUpdate()

@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub ListView7_ItemChecked(sender As Object, e As System.Windows.Forms.ItemCheckedEventArgs)
+    Private Sub ListView7_ItemChecked(sender As Object, e As System.Windows.Forms.ItemCheckedEventArgs) Handles ListView7.ItemChecked
         ' Counters are refreshed only when ListNotChangeIfLoad is 1. For any other value, checking
         ' an item does not update the counters.
         If ListNotChangeIfLoad = 1 Then
@@ -15,7 +15,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ListView7_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListView7_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListView7.MouseDoubleClick
         ' If nothing is selected, SelectedIndices(0) fails and LastKey is not written, but regedit
         ' is still started.
         On Error Resume Next

@@ -71,7 +71,7 @@ Partial Public Class Form1
     '-------------------------------------------------
     'проверка на UPDATE
     '-------------------------------------------------
-    Private Sub Timer7_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Timer7_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer7.Tick
         On Error Resume Next
 
         ' This timer is one-shot. It disables itself and starts a single update check.
@@ -94,7 +94,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Timer8_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Timer8_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer8.Tick
         On Error Resume Next
 
         ' This tick polls. It does nothing until EndCheckUPD becomes 1, then stops both timers so
@@ -139,7 +139,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TabPage2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage2.Paint
 
         If OStype > 5 Then
 
@@ -161,7 +161,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TabPage8_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage8_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage8.Paint
 
         If OStype > 5 Then
 
@@ -181,7 +181,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TabPage7_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage7_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage7.Paint
 
         If OStype > 5 Then
 
@@ -201,7 +201,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TabPage3_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage3_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage3.Paint
 
         If OStype > 5 Then
 
@@ -221,7 +221,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button40.Click
 
 
         On Error Resume Next
@@ -293,31 +293,31 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button40_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button40_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button40.GotFocus
 
         TabPage3.Focus()
 
     End Sub
 
-    Private Sub Button40_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Button40_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button40.MouseDown
 
         Button40.BackgroundImage = BtnNormal
 
     End Sub
 
-    Private Sub Button40_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button40_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button40.MouseHover
 
         Button40.BackgroundImage = BtnMove
 
     End Sub
 
-    Private Sub Button40_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button40_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button40.MouseLeave
 
         Button40.BackgroundImage = BtnNormal
 
     End Sub
 
-    Private Sub Button40_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Button40_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button40.MouseMove
 
         ' The hover image comes back only when no mouse button is held, so the pressed look stays
         ' while dragging.
@@ -329,7 +329,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ListView7_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView7_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView7.ColumnClick
 
         ' The flag is held at 0 during the sort in the same way as during a scan.
         ListNotChangeIfLoad = 0

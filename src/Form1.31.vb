@@ -477,7 +477,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Outlines borderless lists on TabPage12, and only when OStype is greater than 5.
     ''' </summary>
-    Private Sub TabPage12_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage12_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage12.Paint
         If OStype > 5 Then
             Dim g As Graphics = e.Graphics
             Dim p As New Pen(LV_Border_Color, 2)
@@ -496,19 +496,19 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
         ' Any error from showing Form15 is ignored, and the click does nothing further.
         On Error Resume Next
         Form15.Show()
 
     End Sub
 
-    Private Sub Button4_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button4_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.GotFocus
         ' Focus is handed on to TabPage10 as soon as Button4 receives it.
         Me.TabPage10.Focus()
     End Sub
 
-    Private Sub LinkLabel5_Click(sender As Object, e As EventArgs)
+    Private Sub LinkLabel5_Click(sender As Object, e As EventArgs) Handles LinkLabel5.Click
 
     End Sub
 

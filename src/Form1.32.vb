@@ -6,7 +6,7 @@ Partial Public Class Form1
     ''' keys, 4 startup, 5 uninstall). Each tab does nothing unless it has checked items; the
     ''' uninstall tab instead needs exactly one selected item.
     ''' </summary>
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         ' Any failure resumes at the next statement, so the busy flags, EndUpdate/ResumeLayout
         ' pairs and Dispose calls further down still run after a step fails.
         On Error Resume Next
@@ -200,7 +200,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
         Select Case TabControl1.SelectedIndex
             Case 0
                 'Registry
@@ -273,7 +273,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
         Select Case TabControl1.SelectedIndex
             Case 0
                 'Registry
@@ -339,7 +339,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
         On Error Resume Next
         Me.Focus()
         Select Case TabControl1.SelectedIndex
@@ -392,7 +392,7 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         On Error Resume Next
         Form4.ShowDialog(Me)
         Form4.Dispose()
@@ -402,104 +402,104 @@ Partial Public Class Form1
     ''' Pressed-image swap. MouseUp and MouseLeave restore the normal image. The
     ''' SuspendLayout/ResumeLayout pair keeps the strip from re-laying out mid-swap.
     ''' </summary>
-    Private Sub ToolStripButton4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton4.MouseDown
         ToolStrip1.SuspendLayout()
         ToolStripButton4.Image = My.Resources.add2
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton4.MouseLeave
         ToolStrip1.SuspendLayout()
         ToolStripButton4.Image = My.Resources.add
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton3.MouseDown
         ToolStrip1.SuspendLayout()
         ToolStripButton3.Image = My.Resources.Refresh2
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton3.MouseLeave
         ToolStrip1.SuspendLayout()
         ToolStripButton3.Image = My.Resources.refresh
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton3_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton3_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton3.MouseUp
         ToolStrip1.SuspendLayout()
         ToolStripButton3.Image = My.Resources.refresh
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton5.MouseDown
         ToolStrip1.SuspendLayout()
         ToolStripButton5.Image = My.Resources.sellall2
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton5.MouseLeave
         ToolStrip1.SuspendLayout()
         ToolStripButton5.Image = My.Resources.sellall
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton5_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton5_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton5.MouseUp
         ToolStrip1.SuspendLayout()
         ToolStripButton5.Image = My.Resources.sellall
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton6.MouseDown
         ToolStrip1.SuspendLayout()
         ToolStripButton6.Image = My.Resources.deselect2
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton6_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton6_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton6.MouseLeave
         ToolStrip1.SuspendLayout()
         ToolStripButton6.Image = My.Resources.deselect
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton6_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton6_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton6.MouseUp
         ToolStrip1.SuspendLayout()
         ToolStripButton6.Image = My.Resources.deselect
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton4_MouseUp1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton4_MouseUp1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton4.MouseUp
         ToolStrip1.SuspendLayout()
         ToolStripButton4.Image = My.Resources.add
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripDropDownButton1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripDropDownButton1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripDropDownButton1.MouseDown
         ToolStrip1.SuspendLayout()
         ToolStripDropDownButton1.Image = My.Resources.Menu2
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripDropDownButton1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripDropDownButton1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripDropDownButton1.MouseLeave
         ToolStrip1.SuspendLayout()
         ToolStripDropDownButton1.Image = My.Resources.Menu
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripDropDownButton1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripDropDownButton1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripDropDownButton1.MouseUp
         ToolStrip1.SuspendLayout()
         ToolStripDropDownButton1.Image = My.Resources.Menu
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton1_GiveFeedback(ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs)
+    Private Sub ToolStripButton1_GiveFeedback(ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles ToolStripButton1.GiveFeedback
     End Sub
 
     ''' <summary>
     ''' The pressed image shows only when the click would act, using the same checks as the Click
     ''' handler. On the files tab it shows stop1 while deleting.
     ''' </summary>
-    Private Sub ToolStripButton1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton1.MouseDown
         Select Case TabControl1.SelectedIndex
             Case 0
                 If ListView1.CheckedItems.Count > 0 Then
@@ -554,7 +554,7 @@ Partial Public Class Form1
     ''' Restores the idle image. On the files tab this is _stop while a deletion runs, matching the
     ''' caption set in Click.
     ''' </summary>
-    Private Sub ToolStripButton1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.MouseLeave
         ToolStrip1.SuspendLayout()
         Select Case TabControl1.SelectedIndex
             Case 1
@@ -570,7 +570,7 @@ Partial Public Class Form1
         ToolStrip1.ResumeLayout()
     End Sub
 
-    Private Sub ToolStripButton1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton1.MouseUp
         ToolStrip1.SuspendLayout()
         Select Case TabControl1.SelectedIndex
             Case 1
@@ -589,15 +589,15 @@ Partial Public Class Form1
     ''' <summary>
     ''' Toggling this menu item rebuilds the visible uninstall list straight away.
     ''' </summary>
-    Private Sub SystemComponentsToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SystemComponentsToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SystemComponentsToolStripMenuItem.CheckedChanged
         WorkUnistalShow()
     End Sub
 
-    Private Sub SystemComponentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SystemComponentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SystemComponentsToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub MicrosoftSoftwareToolStripMenuItem1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MicrosoftSoftwareToolStripMenuItem1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MicrosoftSoftwareToolStripMenuItem1.CheckedChanged
         WorkUnistalShow()
     End Sub
 
@@ -605,7 +605,7 @@ Partial Public Class Form1
     ''' The five view items act as one radio group: exactly one is checked. SetLVUninstalView takes
     ''' 0–4 in the order Title, Details, List, Small icons, Large icons.
     ''' </summary>
-    Private Sub TitleToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TitleToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TitleToolStripMenuItem1.Click
         TitleToolStripMenuItem1.CheckState = CheckState.Checked
         DetailsToolStripMenuItem1.CheckState = CheckState.Unchecked
         ListToolStripMenuItem1.CheckState = CheckState.Unchecked
@@ -614,7 +614,7 @@ Partial Public Class Form1
         SetLVUninstalView(0)
     End Sub
 
-    Private Sub DetailsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DetailsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DetailsToolStripMenuItem1.Click
         DetailsToolStripMenuItem1.CheckState = CheckState.Checked
         TitleToolStripMenuItem1.CheckState = CheckState.Unchecked
         ListToolStripMenuItem1.CheckState = CheckState.Unchecked
@@ -623,7 +623,7 @@ Partial Public Class Form1
         SetLVUninstalView(1)
     End Sub
 
-    Private Sub ListToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ListToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListToolStripMenuItem1.Click
         ListToolStripMenuItem1.CheckState = CheckState.Checked
         DetailsToolStripMenuItem1.CheckState = CheckState.Unchecked
         TitleToolStripMenuItem1.CheckState = CheckState.Unchecked
@@ -632,7 +632,7 @@ Partial Public Class Form1
         SetLVUninstalView(2)
     End Sub
 
-    Private Sub SmalIconToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SmalIconToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SmalIconToolStripMenuItem1.Click
         SmalIconToolStripMenuItem1.CheckState = CheckState.Checked
         ListToolStripMenuItem1.CheckState = CheckState.Unchecked
         DetailsToolStripMenuItem1.CheckState = CheckState.Unchecked
@@ -641,7 +641,7 @@ Partial Public Class Form1
         SetLVUninstalView(3)
     End Sub
 
-    Private Sub LargeIconToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LargeIconToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LargeIconToolStripMenuItem1.Click
         LargeIconToolStripMenuItem1.CheckState = CheckState.Checked
         SmalIconToolStripMenuItem1.CheckState = CheckState.Unchecked
         ListToolStripMenuItem1.CheckState = CheckState.Unchecked
@@ -650,7 +650,7 @@ Partial Public Class Form1
         SetLVUninstalView(4)
     End Sub
 
-    Private Sub SystemComponentsToolStripMenuItem_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub SystemComponentsToolStripMenuItem_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SystemComponentsToolStripMenuItem.MouseDown
         ' AutoClose is turned off on mouse down, so the drop-down stays open after this item is
         ' clicked.
         ToolStripDropDownButton1.DropDown.AutoClose = False

@@ -5,56 +5,56 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub SystemComponentsToolStripMenuItem_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub SystemComponentsToolStripMenuItem_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SystemComponentsToolStripMenuItem.MouseUp
         Me.ToolStripDropDownButton1.DropDown.AutoClose = True
     End Sub
     ''' <summary>
     ''' MouseDown turns AutoClose off so the drop-down stays open while the item is clicked, and the
     ''' matching MouseUp turns it back on.
     ''' </summary>
-    Private Sub MicrosoftSoftwareToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub MicrosoftSoftwareToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MicrosoftSoftwareToolStripMenuItem1.MouseDown
         Me.ToolStripDropDownButton1.DropDown.AutoClose = False
     End Sub
 
-    Private Sub MicrosoftSoftwareToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub MicrosoftSoftwareToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MicrosoftSoftwareToolStripMenuItem1.MouseUp
         Me.ToolStripDropDownButton1.DropDown.AutoClose = True
     End Sub
-    Private Sub TitleToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TitleToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TitleToolStripMenuItem1.MouseDown
         Me.ToolStripDropDownButton1.DropDown.AutoClose = False
     End Sub
-    Private Sub TitleToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TitleToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TitleToolStripMenuItem1.MouseUp
         Me.ToolStripDropDownButton1.DropDown.AutoClose = True
         ' Refresh redraws the drop-down so the changed item state shows while it stays open.
         Me.ToolStripDropDownButton1.DropDown.Refresh()
     End Sub
-    Private Sub DetailsToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DetailsToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DetailsToolStripMenuItem1.MouseDown
         Me.ToolStripDropDownButton1.DropDown.AutoClose = False
     End Sub
-    Private Sub DetailsToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DetailsToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DetailsToolStripMenuItem1.MouseUp
         Me.ToolStripDropDownButton1.DropDown.AutoClose = True
         Me.ToolStripDropDownButton1.DropDown.Refresh()
     End Sub
-    Private Sub ListToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListToolStripMenuItem1.MouseDown
         Me.ToolStripDropDownButton1.DropDown.AutoClose = False
     End Sub
 
-    Private Sub ListToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListToolStripMenuItem1.MouseUp
         Me.ToolStripDropDownButton1.DropDown.AutoClose = True
         Me.ToolStripDropDownButton1.DropDown.Refresh()
     End Sub
-    Private Sub SmalIconToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub SmalIconToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SmalIconToolStripMenuItem1.MouseDown
         Me.ToolStripDropDownButton1.DropDown.AutoClose = False
     End Sub
 
-    Private Sub SmalIconToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub SmalIconToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SmalIconToolStripMenuItem1.MouseUp
         Me.ToolStripDropDownButton1.DropDown.AutoClose = True
         Me.ToolStripDropDownButton1.DropDown.Refresh()
     End Sub
-    Private Sub LargeIconToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LargeIconToolStripMenuItem1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LargeIconToolStripMenuItem1.MouseDown
         Me.ToolStripDropDownButton1.DropDown.AutoClose = False
     End Sub
 
-    Private Sub LargeIconToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LargeIconToolStripMenuItem1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LargeIconToolStripMenuItem1.MouseUp
         Me.ToolStripDropDownButton1.DropDown.AutoClose = True
         Me.ToolStripDropDownButton1.DropDown.Refresh()
     End Sub
@@ -108,11 +108,11 @@ Partial Public Class Form1
         End Select
     End Sub
 
-    Private Sub TabPage3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabPage3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabPage3.Click
 
     End Sub
 
-    Private Sub ListView4_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs)
+    Private Sub ListView4_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles ListView4.ItemChecked
 
         If ListNotChangeIfLoad = 1 Then
             ' The counts are refreshed only while ListNotChangeIfLoad is 1.
@@ -122,7 +122,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ListView4_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListView4_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView4.MouseUp
         If ListView4.SelectedItems.Count = 1 Then
             ' Tag "7" on the command subitem marks an entry as disabled. The menu offers Enable
             ' for such entries and Disable for the rest. Only a single selection gets the menu.
@@ -140,11 +140,11 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ListView4_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ListView4_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView4.SelectedIndexChanged
 
     End Sub
 
-    Private Sub DisableToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DisableToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisableToolStripMenuItem.Click
         ' Each failing line is skipped and the following lines still run, so the item is restyled
         ' whether or not the earlier calls succeeded.
         On Error Resume Next
@@ -175,7 +175,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub EnableToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EnableToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnableToolStripMenuItem.Click
         On Error Resume Next
 
         If ListView4.SelectedItems.Count = 1 Then
@@ -278,20 +278,20 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click
         Form9.ShowDialog(Me)
         ' Disposing the default instance after the modal dialog closes means the next access to
         ' Form9 creates a new form.
         Form9.Dispose()
     End Sub
 
-    Private Sub ListView9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ListView9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView9.SelectedIndexChanged
 
     End Sub
 
 
 
-    Private Sub HideUserNameToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HideUserNameToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles HideUserNameToolStripMenuItem.CheckedChanged
         If Me.HideUserNameToolStripMenuItem.Checked = True Then
             LinkLabel5.Visible = True
             SettingAPP(45) = "1"
@@ -304,17 +304,17 @@ Partial Public Class Form1
         writeINI(AppPath() + ConfPatch, "UI", "ShowUname", SettingAPP(45), False)
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
 
     End Sub
 
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Form9.ShowDialog(Me)
         Form9.Dispose()
 
     End Sub
 
-    Private Sub SaveWindowSizeToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SaveWindowSizeToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveWindowSizeToolStripMenuItem.CheckedChanged
         If Me.SaveWindowSizeToolStripMenuItem.Checked = True Then
             SettingAPP(46) = "1"
         Else
@@ -325,11 +325,11 @@ Partial Public Class Form1
         If CydetraProgLoadComplete = 7 Then writeINI(AppPath() + ConfPatch, "UI", "SaveWinS", SettingAPP(46), False)
     End Sub
 
-    Private Sub HideUserNameToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HideUserNameToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HideUserNameToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub ShowTitleImageToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowTitleImageToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowTitleImageToolStripMenuItem.CheckedChanged
         If Me.ShowTitleImageToolStripMenuItem.Checked = True Then
             Me.PictureBox1.Visible = True
             Me.PictureBox3.Visible = True
@@ -363,11 +363,11 @@ Partial Public Class Form1
         ResizedForm()
     End Sub
 
-    Private Sub ShowTitleImageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowTitleImageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowTitleImageToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub ShowStatusBarToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowStatusBarToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowStatusBarToolStripMenuItem.CheckedChanged
         If Me.ShowStatusBarToolStripMenuItem.Checked = True Then
             StatusStrip1.Visible = True
 
@@ -385,11 +385,11 @@ Partial Public Class Form1
         If CydetraProgLoadComplete = 7 Then writeINI(AppPath() + ConfPatch, "UI", "ShowStatusB", SettingAPP(48), False)
     End Sub
 
-    Private Sub ShowStatusBarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowStatusBarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowStatusBarToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub ShowButtonAboveTabpageToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowButtonAboveTabpageToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowButtonAboveTabpageToolStripMenuItem.CheckedChanged
         SetBtnPos()
 
     End Sub
@@ -498,29 +498,29 @@ Partial Public Class Form1
         End If
     End Function
 
-    Private Sub ShowButtonAboveTabpageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowButtonAboveTabpageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowButtonAboveTabpageToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub ClickModeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClickModeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ClickModeToolStripMenuItem.Click
         On Error Resume Next
         Start1Click()
     End Sub
 
-    Private Sub LinkLabel4_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel4_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel4.LinkClicked
 
     End Sub
 
-    Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
         Form16.ShowDialog(Me)
         Form16.Dispose()
     End Sub
 
-    Private Sub LinkLabel3_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel3_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel3.LinkClicked
 
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
         On Error Resume Next
         ' The current view is kept in PreTabView before CurrentTabView is set to 100 while Form14
         ' is open.
@@ -530,21 +530,21 @@ Partial Public Class Form1
         Form14.Dispose()
     End Sub
 
-    Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
         Form9.ShowDialog(Me)
         Form9.Dispose()
     End Sub
 
-    Private Sub CheckUpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckUpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckUpdateToolStripMenuItem.Click
         ' Both Update flags are set before Form13 opens.
-        Update.ShowUPDwindow = 1
-        Update.FormUPDloadType = 1
+        ShowUPDwindow = 1
+        FormUPDloadType = 1
         Form13.ShowDialog(Me)
         Form13.Dispose()
 
     End Sub
 
-    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
         On Error Resume Next
         Button2.Focus()
         Me.Focus()
@@ -552,7 +552,7 @@ Partial Public Class Form1
         Form11.Dispose()
     End Sub
 
-    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
         On Error Resume Next
         Button1.Focus()
         Me.Focus()
@@ -560,17 +560,17 @@ Partial Public Class Form1
         Form12.Dispose()
     End Sub
 
-    Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
         On Error Resume Next
         ' Form15 is opened modeless and is not disposed here, unlike the other dialogs.
         Form15.Show()
     End Sub
 
-    Private Sub TabPage1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabPage1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabPage1.Click
 
     End Sub
 
-    Private Sub TabPage1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage1.Paint
         ' Borders are drawn only when OStype is above 5, and only around list views that have no
         ' border of their own. The 2-pixel pen is disposed after the loop.
         If OStype > 5 Then
@@ -587,7 +587,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub TabPage10_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage10_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage10.Paint
         If OStype > 5 Then
             Dim g As Graphics = e.Graphics
             Dim myPen = New Pen(Color.White, 0.1F)

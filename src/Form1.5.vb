@@ -62,7 +62,7 @@ Partial Public Class Form1
                             If LCase(SvalueNames) = LCase("UninstallString") Then
 
 
-                                If LCase(SvalueNames).IndexOf(LCase("MsiExec")) <> 0 Then
+                                If LCase(SVALUE).IndexOf(LCase("MsiExec")) <> -1 Then
                                     ' The product key comes from the GUID inside the value; an
                                     ' existing Transforms file means the package is still present,
                                     ' so the entry is not listed.
@@ -201,7 +201,7 @@ Partial Public Class Form1
                             If LCase(SvalueNames) = LCase("UninstallString") Then
 
 
-                                If LCase(SvalueNames).IndexOf(LCase("MsiExec")) <> 0 Then
+                                If LCase(SVALUE).IndexOf(LCase("MsiExec")) <> -1 Then
                                     If InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, "Installer\Products\" & decodeMSI(ReturnGuidFromSTR(SVALUE))) Then
 
                                         If InitFileEX2(CorectStr(GetRegValue(RegistryHive.ClassesRoot, INSTALERD(b) & "\Products\" & decodeMSI(ReturnGuidFromSTR(SVALUE)), "Transforms", Nothing))) Then

@@ -81,7 +81,7 @@ Partial Public Class Form1
                 If CheckKeyExist(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\DefaultIcon") = True Then
                     c2 = ""
                     keyFound = 7
-                    c1 = GetRegValue(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\DefaultIcon", "", i1)
+                    c1 = GetRegValue(Microsoft.Win32.RegistryHive.ClassesRoot, SKey & "\DefaultIcon", "", i1)
                     If i1 = 0 Then
                         ' A DefaultIcon key with a blank default value is reported with
                         ' LanguageBD(15), unless InitOthersRegObect returns True. Non-blank
@@ -118,7 +118,7 @@ Partial Public Class Form1
                                         ' This call overwrites c1 and i1. The CLSID check
                                         ' below reads its own value again, so the overwrite
                                         ' does not reach it.
-                                        c1 = GetRegValue(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey, "FriendlyTypeName", i1)
+                                        c1 = GetRegValue(Microsoft.Win32.RegistryHive.ClassesRoot, SKey, "FriendlyTypeName", i1)
                                         If i1 = 0 Then
                                             If Trim(c1) <> "" Then
                                                 If InitFileEX2(CorectStr(DecodeEnvironmentPath(c1))) Then
@@ -148,15 +148,11 @@ Partial Public Class Form1
                 If CheckKeyExist(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\CLSID") = True Then
                     c2 = ""
                     keyFound = 7
-                    c1 = GetRegValue(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\CLSID", "", i1)
+                    c1 = GetRegValue(Microsoft.Win32.RegistryHive.ClassesRoot, SKey & "\CLSID", "", i1)
                     If i1 = 0 Then
                         If Trim(c1) = "" Then
                             If InitOthersRegObect("HKEY_CLASSES_ROOT", SKey & "\CLSID", False, 0) = False Then
-                                ' The CLSID, CurVer, PersistentHandler and extension-default
-                                ' branches set ListViewName1 before AddItem. The DefaultIcon,
-                                ' shellex, OpenWithList and fallback branches set ListViewName
-                                ' instead.
-                                ListViewName1 = ListView1
+                                ListViewName = ListView1
                                 AddItem(GetShotAXkey(SKey, 1), c1, RootKey & "\" & SKey & "\CLSID", LanguageBD(12), 11)
                             End If
                         Else
@@ -165,7 +161,7 @@ Partial Public Class Form1
                             ' key are reported only when InitOthersRegObect returns False.
                             If InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, "CLSID\" & c1) = False Then
                                 If InitOthersRegObect("HKEY_CLASSES_ROOT", SKey & "\CLSID", False, 0) = False Then
-                                    ListViewName1 = ListView1
+                                    ListViewName = ListView1
                                     AddItem(GetShotAXkey(SKey, 1), c1, RootKey & "\" & SKey & "\CLSID", LanguageBD(9), 11)
                                 End If
                             End If
@@ -176,17 +172,17 @@ Partial Public Class Form1
                 If CheckKeyExist(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\CurVer") = True Then
                     c2 = ""
                     keyFound = 7
-                    c1 = GetRegValue(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\CurVer", "", i1)
+                    c1 = GetRegValue(Microsoft.Win32.RegistryHive.ClassesRoot, SKey & "\CurVer", "", i1)
                     If i1 = 0 Then
                         If Trim(c1) = "" Then
-                            ListViewName1 = ListView1
+                            ListViewName = ListView1
                             AddItem(GetShotAXkey(SKey, 1), c1, RootKey & "\" & SKey & "\CurVer", LanguageBD(12), 11)
                         Else
                             ' Unlike the CLSID check, CurVer has no InitOthersRegObect
                             ' exemption. Any blank value or non-existent target key under
                             ' HKEY_CLASSES_ROOT is reported.
                             If InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, c1) = False Then
-                                ListViewName1 = ListView1
+                                ListViewName = ListView1
                                 AddItem(GetShotAXkey(SKey, 1), c1, RootKey & "\" & SKey & "\CurVer", LanguageBD(51), 11)
                             End If
                         End If
@@ -233,7 +229,7 @@ Partial Public Class Form1
                     Else
                         If CheckInSystemExKey(SKey) = False Then
                             c2 = ""
-                            c1 = GetRegValue(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey, "", i1)
+                            c1 = GetRegValue(Microsoft.Win32.RegistryHive.ClassesRoot, SKey, "", i1)
                             If i1 = 0 Then
                                 ' A blank default value on an extension is not reported. Only
                                 ' a non-blank value naming a missing HKEY_CLASSES_ROOT key is
@@ -242,7 +238,7 @@ Partial Public Class Form1
 
                                 Else
                                     If InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, c1) = False Then
-                                        ListViewName1 = ListView1
+                                        ListViewName = ListView1
                                         AddItem(GetShotAXkey(SKey, 1), c1, RootKey & "\" & SKey, LanguageBD(8), 11)
                                     End If
                                 End If
@@ -262,17 +258,17 @@ Partial Public Class Form1
                     If CheckKeyExist(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\PersistentHandler") = True Then
                         c2 = ""
                         keyFound = 7
-                        c1 = GetRegValue(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, SKey & "\PersistentHandler", "", i1)
+                        c1 = GetRegValue(Microsoft.Win32.RegistryHive.ClassesRoot, SKey & "\PersistentHandler", "", i1)
                         If i1 = 0 Then
                             If Trim(c1) = "" Then
-                                ListViewName1 = ListView1
+                                ListViewName = ListView1
                                 AddItem(GetShotAXkey(SKey, 1), c1, RootKey & "\" & SKey & "\PersistentHandler", LanguageBD(12), 11)
                             Else
                                 ' Like CLSID, PersistentHandler must name a key under
                                 ' HKEY_CLASSES_ROOT\CLSID, but here there is no
                                 ' InitOthersRegObect exemption.
                                 If InitKey(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, "CLSID\" & c1) = False Then
-                                    ListViewName1 = ListView1
+                                    ListViewName = ListView1
                                     AddItem(GetShotAXkey(SKey, 1), c1, RootKey & "\" & SKey & "\PersistentHandler", LanguageBD(9), 11)
                                 End If
                             End If
@@ -312,7 +308,7 @@ Partial Public Class Form1
         CheckInSystemExKey = True
         If CheckKeyExist(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, keysJ) = True Then
 
-            i1 = GetRegValue(ERegistryPossibleRoots.HKEY_CLASSES_ROOT, keysJ, "PerceivedType", c2)
+            i1 = GetRegValue(Microsoft.Win32.RegistryHive.ClassesRoot, keysJ, "PerceivedType", c2)
             If c2 = 0 Then
                 If Trim(i1) = "" Then
 

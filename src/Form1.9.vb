@@ -160,7 +160,7 @@ Partial Public Class Form1
         Form1_Resize(sender, e)
 
         ' Set only after the forced resize, so that call still sees the earlier value.
-        JoyoProgLoadComplete = 7
+        CydetraProgLoadComplete = 7
 
         ' Values 0 to 6 choose the start tab. Any other value leaves the designer's tab. Tab 3
         ' also shows and focuses the form before switching.
@@ -232,7 +232,7 @@ Partial Public Class Form1
                                   ByVal sValueName As String,
                                   ByVal sValue As Object,
                                   ByVal lFound As VReg.FOUND_WHERE,
-                                  ByVal vType As String)
+                                  ByVal vType As String) Handles VMReg.SearchFound
         On Error Resume Next
         If SleepRefresh = 1 Then
             LabelsName = Label1

@@ -160,7 +160,7 @@ Public Class Form12
         CheckBox7.Left = Button41.Left + (Button41.Width \ 2) - (CheckBox7.Width \ 2) - 8       ' <-- MainEngine
         CheckBox8.Left = Button41.Left + (Button41.Width \ 2) - (CheckBox8.Width \ 2) - 8
 
-        ' RBcopleate 1 or 2 shows only the result screen. Value 2 also saves the .old hives as a
+        ' RBcopleate 1 or 2 shows only the result screen. Value 2 also saves the .Old hives as a
         ' RollBack backup.
         If RBcopleate = 1 Or RBcopleate = 2 Then            'ONLY RESTORE
             TabControl1.SelectedIndex = 1
@@ -184,10 +184,10 @@ Public Class Form12
             If RBcopleate = 2 Then                      ' RollBack
                 Dim CountF As Integer = 0
                 For ix = 0 To ListView2.Items.Count - 1
-                    ' Rollback runs only if the previous restore left .old files in
+                    ' Rollback runs only if the previous restore left .Old files in
                     ' Backup\Restore. With none there is nothing to keep, and the form closes at
                     ' once.
-                    If InitFileEX(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".old") Then
+                    If InitFileEX(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".Old") Then
                         CountF = CountF + 1
                     End If
                 Next
@@ -226,16 +226,16 @@ Public Class Form12
                 writeINI(AppPath() & "Backup\RollBack\Backup.inf", "Inf", "User", My.User.Name.ToString, False)
 
                 For ix = 0 To ListView2.Items.Count - 1
-                    If InitFileEX(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".old") Then
+                    If InitFileEX(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".Old") Then
                         ' Tags here come from GetRegHives ("MACHINE"/"USER"). They are stored as
                         ' Type 0 and 1, the values the hive restore in Button10_Click switches on.
                         Select Case LCase(ListView2.Items(ix).Tag)
                             Case LCase("MACHINE")
-                                CompressFile(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".old", AppPath() & "Backup\RollBack\" & ListView2.Items(ix).Text & ".jbackup")
+                                CompressFile(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".Old", AppPath() & "Backup\RollBack\" & ListView2.Items(ix).Text & ".jBackup")
                                 writeINI(AppPath() & "Backup\RollBack\Backup.inf", CountF.ToString, "Hive", Trim(ListView2.Items(ix).Text), False)
                                 writeINI(AppPath() & "Backup\RollBack\Backup.inf", CountF.ToString, "Type", "0", False)
                             Case LCase("USER")
-                                CompressFile(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".old", AppPath() & "Backup\RollBack\" & ListView2.Items(ix).Text & ".jbackup")
+                                CompressFile(AppPath() & "Backup\Restore\" & ListView2.Items(ix).Text & ".Old", AppPath() & "Backup\RollBack\" & ListView2.Items(ix).Text & ".jBackup")
                                 writeINI(AppPath() & "Backup\RollBack\Backup.inf", CountF.ToString, "Hive", Trim(ListView2.Items(ix).Text), False)
                                 writeINI(AppPath() & "Backup\RollBack\Backup.inf", CountF.ToString, "Type", "1", False)
                         End Select
@@ -249,7 +249,7 @@ Public Class Form12
                 writeINI(AppPath() & "Backup\RollBack\Backup.inf", "Inf", "Count", CountF.ToString, False)
                 writeINI(AppPath() & "Backup\RollBack\Backup.inf", "Inf", "Time", ckInf, False)
 
-                ' The .old files now live compressed in RollBack. Backup\Restore is removed so the
+                ' The .Old files now live compressed in RollBack. Backup\Restore is removed so the
                 ' next start does not build the rollback again.
                 If InitFileEX(AppPath() & "Backup\Restore") Then My.Computer.FileSystem.DeleteDirectory(AppPath() & "Backup\Restore", FileIO.DeleteDirectoryOption.DeleteAllContents)
                 ' With RollBacupNoView the form was never shown, because Load hides it first. It
@@ -296,6 +296,7 @@ Public Class Form12
 #End Region
     Public Sub GetRegHives()            ' Get Sets Reg
         ListView2.Items.Clear()
+        AllCurSize = 0
 
         GetHives = Nothing
         GetHives = New VReg
@@ -579,12 +580,12 @@ Public Class Form12
                     curTagName = MassHives(ixp)
                     AddItem(LanguageBD(333), MassHives(ixp), 0)
 
-                    SaveKey(MassHives(ixp), FullBackUpPath & "\" & MassHives(ixp) & ".backup", HKEY_LOCAL_MACHINE)
+                    SaveKey(MassHives(ixp), FullBackUpPath & "\" & MassHives(ixp) & ".Backup", HKEY_LOCAL_MACHINE)
                     If NeedCompress = 1 Then
-                        ' With compression on, only the .jbackup is kept and the raw .backup is
+                        ' With compression on, only the .jBackup is kept and the raw .Backup is
                         ' deleted.
-                        CompressFile(FullBackUpPath & "\" & MassHives(ixp) & ".backup", FullBackUpPath & "\" & MassHives(ixp) & ".jbackup")
-                        If InitFileEX(FullBackUpPath & "\" & MassHives(ixp) & ".backup") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\" & MassHives(ixp) & ".backup")
+                        CompressFile(FullBackUpPath & "\" & MassHives(ixp) & ".Backup", FullBackUpPath & "\" & MassHives(ixp) & ".jBackup")
+                        If InitFileEX(FullBackUpPath & "\" & MassHives(ixp) & ".Backup") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\" & MassHives(ixp) & ".Backup")
                     End If
                     ' Sections are numbered 0..Count-1 over saved hives only. Type 0 is a MACHINE
                     ' hive and 1 a USER hive, matching the restore switch.
@@ -603,10 +604,10 @@ Public Class Form12
                     curTagName = MassHives(ixp)
                     AddItem(LanguageBD(333), MassHives(ixp), 0)
 
-                    SaveKey(MassHives(ixp), FullBackUpPath & "\" & MassHives(ixp) & ".backup", HKEY_USERS)
+                    SaveKey(MassHives(ixp), FullBackUpPath & "\" & MassHives(ixp) & ".Backup", HKEY_USERS)
                     If NeedCompress = 1 Then
-                        CompressFile(FullBackUpPath & "\" & Trim(MassHives(ixp)) & ".backup", FullBackUpPath & "\" & MassHives(ixp) & ".jbackup")
-                        If InitFileEX(FullBackUpPath & "\" & MassHives(ixp) & ".backup") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\" & MassHives(ixp) & ".backup")
+                        CompressFile(FullBackUpPath & "\" & Trim(MassHives(ixp)) & ".Backup", FullBackUpPath & "\" & MassHives(ixp) & ".jBackup")
+                        If InitFileEX(FullBackUpPath & "\" & MassHives(ixp) & ".Backup") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\" & MassHives(ixp) & ".Backup")
                     End If
                     writeINI(FullBackUpPath & "\Backup.inf", CountF.ToString, "Hive", MassHives(ixp), False)
                     writeINI(FullBackUpPath & "\Backup.inf", CountF.ToString, "Type", "1", False)
@@ -647,7 +648,7 @@ Public Class Form12
             ' Ends the first process named regedit after each export.
             KillRE()
             If NeedCompress = 1 Then
-                CompressFile(FullBackUpPath & "\HKLM.reg", FullBackUpPath & "\HKLM.jbackup")
+                CompressFile(FullBackUpPath & "\HKLM.reg", FullBackUpPath & "\HKLM.jBackup")
                 If InitFileEX(FullBackUpPath & "\HKLM.reg") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\HKLM.reg")
             End If
             ' Each section stores the short name (HKLM, Software, Classes, SYSTEM, HKUS, HKCU).
@@ -671,7 +672,7 @@ Public Class Form12
             ExportRegistryNT(FullBackUpPath & "\Software.reg", "HKEY_LOCAL_MACHINE\SOFTWARE")
             KillRE()
             If NeedCompress = 1 Then
-                CompressFile(FullBackUpPath & "\Software.reg", FullBackUpPath & "\Software.jbackup")
+                CompressFile(FullBackUpPath & "\Software.reg", FullBackUpPath & "\Software.jBackup")
                 If InitFileEX(FullBackUpPath & "\Software.reg") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\Software.reg")
             End If
             writeINI(FullBackUpPath & "\Backup.inf", CountF.ToString, "Reg", "Software", False)
@@ -692,7 +693,7 @@ Public Class Form12
             ExportRegistryNT(FullBackUpPath & "\Classes.reg", "HKEY_LOCAL_MACHINE\SOFTWARE\Classes")
             KillRE()
             If NeedCompress = 1 Then
-                CompressFile(FullBackUpPath & "\Classes.reg", FullBackUpPath & "\Classes.jbackup")
+                CompressFile(FullBackUpPath & "\Classes.reg", FullBackUpPath & "\Classes.jBackup")
                 If InitFileEX(FullBackUpPath & "\Classes.reg") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\Classes.reg")
             End If
             writeINI(FullBackUpPath & "\Backup.inf", CountF.ToString, "Reg", "Classes", False)
@@ -714,7 +715,7 @@ Public Class Form12
             ExportRegistryNT(FullBackUpPath & "\SYSTEM.reg", "HKEY_LOCAL_MACHINE\SYSTEM")
             KillRE()
             If NeedCompress = 1 Then
-                CompressFile(FullBackUpPath & "\SYSTEM.reg", FullBackUpPath & "\SYSTEM.jbackup")
+                CompressFile(FullBackUpPath & "\SYSTEM.reg", FullBackUpPath & "\SYSTEM.jBackup")
                 If InitFileEX(FullBackUpPath & "\SYSTEM.reg") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\SYSTEM.reg")
             End If
             writeINI(FullBackUpPath & "\Backup.inf", CountF.ToString, "Reg", "SYSTEM", False)
@@ -736,7 +737,7 @@ Public Class Form12
             ExportRegistryNT(FullBackUpPath & "\HKUS.reg", "HKEY_USERS")
             KillRE()
             If NeedCompress = 1 Then
-                CompressFile(FullBackUpPath & "\HKUS.reg", FullBackUpPath & "\HKUS.jbackup")
+                CompressFile(FullBackUpPath & "\HKUS.reg", FullBackUpPath & "\HKUS.jBackup")
                 If InitFileEX(FullBackUpPath & "\HKUS.reg") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\HKUS.reg")
             End If
             writeINI(FullBackUpPath & "\Backup.inf", CountF.ToString, "Reg", "HKUS", False)
@@ -758,7 +759,7 @@ Public Class Form12
             ExportRegistryNT(FullBackUpPath & "\HKCU.reg", "HKEY_CURRENT_USER")
             KillRE()
             If NeedCompress = 1 Then
-                CompressFile(FullBackUpPath & "\HKCU.reg", FullBackUpPath & "\HKCU.jbackup")
+                CompressFile(FullBackUpPath & "\HKCU.reg", FullBackUpPath & "\HKCU.jBackup")
                 If InitFileEX(FullBackUpPath & "\HKCU.reg") Then My.Computer.FileSystem.DeleteFile(FullBackUpPath & "\HKCU.reg")
             End If
             writeINI(FullBackUpPath & "\Backup.inf", CountF.ToString, "Reg", "HKCU", False)
@@ -1272,7 +1273,7 @@ Public Class Form12
             If Not InStr(LCase(Dirs_name), LCase("Restore")) Then
                 ' Only folders named \Reg_Backup_... or \RollBack that hold a Backup.inf are
                 ' listed.
-                If InStr(LCase(Dirs_name), LCase("\Reg_Backup_")) <> 0 Or InStr(LCase(Dirs_name), LCase("\RollBack")) <> 0 Then
+                If InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\Reg_Backup_")) <> 0 Or InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\RollBack")) <> 0 Then
                     If InitFileEX(Dirs_name & "\Backup.inf") Then
                         ListView1.Items.Add(GetLastKeyInPath(Dirs_name), 2)
                         ListView1.Items(ListView1.Items.Count - 1).Tag = Dirs_name
@@ -1297,7 +1298,7 @@ Public Class Form12
         For Each Dirs_name As String In My.Computer.FileSystem.GetDirectories(path)
             Application.DoEvents()
             If Not InStr(LCase(Dirs_name), LCase("Restore")) Then
-                If InStr(LCase(Dirs_name), LCase("\Reg_Backup_")) <> 0 Or InStr(LCase(Dirs_name), LCase("\RollBack")) <> 0 Then
+                If InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\Reg_Backup_")) <> 0 Or InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\RollBack")) <> 0 Then
                     If InitFileEX(Dirs_name & "\Backup.inf") Then
                         ListViewName1 = ListView1       ' AddItem1
                         AddItem1(GetLastKeyInPath(Dirs_name), sGetINI(Dirs_name & "\Backup.inf", "Inf", "Type", ""), sGetINI(Dirs_name & "\Backup.inf", "Inf", "Time", ""), sGetINI(Dirs_name & "\Backup.inf", "Inf", "User", ""), Dirs_name)    'AddItem1
@@ -1321,26 +1322,26 @@ Public Class Form12
 
         For ix = 0 To ListView2.Items.Count - 1
             If ListView2.Items(ix).Checked Then
-                If InitFileEX(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".Reg") Or InitFileEX(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".jBackup") Then
+                If InitFileEX(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".reg") Or InitFileEX(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".jBackup") Then
                     ' Files of 2096 bytes or less are skipped.
-                    If GetRegSize2(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".Reg") > 2096 Or GetRegSize2(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".jBackup") > 2096 Then
+                    If GetRegSize2(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".reg") > 2096 Or GetRegSize2(CurSelBacupPath & "\" & ListView2.Items(ix).Tag & ".jBackup") > 2096 Then
                         templbl2 = LanguageBD(336)
                         ListViewName = ListView2
                         curTagName = ListView2.Items(ix).Name
                         AddItem(LanguageBD(336), ListView2.Items(ix).Name, 0)
 
                         If InitFileEX(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".jBackup")) Then
-                            ' An existing .Reg is deleted and rebuilt from the .jBackup, so the
+                            ' An existing .reg is deleted and rebuilt from the .jBackup, so the
                             ' compressed copy always wins.
-                            If InitFileEX(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".Reg")) Then My.Computer.FileSystem.DeleteFile(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".Reg"))
-                            DeCompressFile(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".jBackup"), CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".Reg"))
+                            If InitFileEX(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".reg")) Then My.Computer.FileSystem.DeleteFile(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".reg"))
+                            DeCompressFile(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".jBackup"), CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".reg"))
                         End If
-                        ImportRegistry(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".Reg"))
+                        ImportRegistry(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".reg"))
 
-                        ' When the compressed copy exists, the unpacked .Reg is removed again,
+                        ' When the compressed copy exists, the unpacked .reg is removed again,
                         ' leaving the backup folder as it was.
                         If InitFileEX(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".jBackup")) Then
-                            If InitFileEX(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".Reg")) Then My.Computer.FileSystem.DeleteFile(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".Reg"))
+                            If InitFileEX(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".reg")) Then My.Computer.FileSystem.DeleteFile(CurSelBacupPath & "\" & Trim(ListView2.Items(ix).Tag & ".reg"))
                         End If
                         curTagName = ""
                         ListViewName = ListView2
@@ -1653,7 +1654,7 @@ Public Class Form12
             If ListView1.Items(ix).Checked Then
                 ' Only a folder whose path contains \Reg_Backup or \RollBack is deleted, and only
                 ' the first checked one.
-                If InStr(LCase(ListView1.Items(ix).Tag), LCase("\Reg_Backup")) <> 0 Or InStr(LCase(ListView1.Items(ix).Tag), LCase("\RollBack")) <> 0 Then
+                If InStr(LCase(Replace(ListView1.Items(ix).Tag, "/", "\")), LCase("\Reg_Backup")) <> 0 Or InStr(LCase(Replace(ListView1.Items(ix).Tag, "/", "\")), LCase("\RollBack")) <> 0 Then
                     My.Computer.FileSystem.DeleteDirectory(ListView1.Items(ix).Tag, FileIO.DeleteDirectoryOption.DeleteAllContents)
                     ListView1.Items(ix).Remove()
                     Exit For

@@ -256,6 +256,7 @@ Public Class Form13
         'Здесь мы проверим, какие файлы мы будем скачивать, и какова их общая длина в байтах:
         AllFileSizeWeb = 0
         nRead = 0
+        ErrDownload = 0
         curDownFile = "ok"
         If TypeOfUPD = 1 Then 'Ручное обновление
             For q = 0 To UBound(FileListToDownload)
@@ -302,6 +303,7 @@ Public Class Form13
 
             'Начинаем закачку:
             For q = 0 To UBound(FileListToDownload)
+                If FileListToDownload(q) = "No_init_file_size" Then Continue For
 
                 'Здесь мы смотрим - файл Dorretro Cleaner.exe не заменяется в данном обновлении, если заменяется, то поднимаем переменную заменяется и сначала скачиваем его во временный файл, затем переименовываем
                 If InStr(LCase(FileListToDownload(q)), LCase("Dorretro Cleaner.exe")) And Not InStr(LCase(FileListToDownload(q)), LCase("Dorretro Cleaner.exe.config")) Then
@@ -399,7 +401,7 @@ Public Class Form13
                 nRead = nRead + n
 
                 'Пересчитываем данные из байтов в проценты и также переводим в Килобайты:
-                Dim perce As Int16 = nRead * 100 / AllFileSizeWeb 'Процент выполнения
+                Dim perce As Int16 = nRead * 100L / AllFileSizeWeb 'Процент выполнения
                 Me.Invoke(DelistRefresh, AllFileSizeWeb, nRead, perce, speed)
 
                 If n = 0 Then Exit Do

@@ -42,7 +42,7 @@ Partial Public Class Form14
 
     Private Sub NumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown1.ValueChanged
         ' During loading, setting the stored value does not write it back again.
-        If JoyoProgLoadComplete <> 7 Then Exit Sub
+        If CydetraProgLoadComplete <> 7 Then Exit Sub
         ' SettingAPP keeps the in-memory copy in step with the SecToADel key, so both must be
         ' updated together.
         SettingAPP(33) = NumericUpDown1.Value.ToString
@@ -63,7 +63,7 @@ Partial Public Class Form14
         End If
     End Sub
     Private Sub NumericUpDown2_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown2.ValueChanged
-        If JoyoProgLoadComplete <> 7 Then Exit Sub
+        If CydetraProgLoadComplete <> 7 Then Exit Sub
         SettingAPP(34) = NumericUpDown2.Value.ToString
 
         writeINI(AppPath() + ConfPatch, "OneClick", "MaxReScan", NumericUpDown2.Value.ToString, False)
@@ -72,9 +72,9 @@ Partial Public Class Form14
     Private Sub ListView1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
     End Sub
     Private Sub ListView8_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles ListView8.ItemCheck
-        ' Nothing is saved until JoyoProgLoadComplete reaches 7, so filling the list while loading
+        ' Nothing is saved until CydetraProgLoadComplete reaches 7, so filling the list while loading
         ' does not write back to the settings file.
-        If JoyoProgLoadComplete <> 7 Then Exit Sub
+        If CydetraProgLoadComplete <> 7 Then Exit Sub
         ' ItemCheck runs before the item's Checked value changes, so the new state is taken from
         ' e.NewValue.
         writeINI(AppPath() + ConfPatch, "History", CStr(e.Index), CStr(e.NewValue), False)
@@ -180,7 +180,7 @@ Partial Public Class Form14
         Next
     End Sub
     Private Sub TreeView1_AfterCheck1(sender As Object, e As TreeViewEventArgs) Handles TreeView1.AfterCheck
-        If JoyoProgLoadComplete <> 7 Then Exit Sub
+        If CydetraProgLoadComplete <> 7 Then Exit Sub
         Dim rInfo() As String
         ' AfterCheck also fires for each node the preset menus change, so every preset is saved
         ' through this handler once loading is done.
@@ -198,7 +198,7 @@ Partial Public Class Form14
 
     End Sub
     Private Sub ListView10_ItemCheck1(sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListView10.ItemCheck
-        If JoyoProgLoadComplete <> 7 Then Exit Sub
+        If CydetraProgLoadComplete <> 7 Then Exit Sub
         ' Items 0 to 17 are built-in file types, saved under keys 10000 to 10017 (index 5 becomes
         ' key "10005"). Later items are user types, keyed by their own text.
         If e.Index <= 17 Then

@@ -43,6 +43,12 @@ Partial Public Class Form14
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
     Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    ''' <summary>
+    ''' The lists' default extended styles, read at load (slots 0-10) so the grid-line choice can be undone.
+    ''' </summary>
+    Dim ListLVDefStyle14 As New List(Of Integer)(New Integer(10) {})
+    Dim LoadCopleteV As Integer = 0
+    Dim OneReparentLV As Integer = 0
 
     Private Sub LinkLabel45_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel45.Click
         ' This is set before the dialog opens so it is in place while Form7 runs.

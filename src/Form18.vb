@@ -35,7 +35,7 @@ Public Class Form18
 
         End If
 
-        Dim Pieces() As String = Split(".exe;.dll;.ocx;.sys;.386;.adv;.ani;.bcd;.cpl;.cur;.dev;.ico;.lnk;.ini;.vxd;.doc;.docx;.fla;.xls;.xlsx;.xml;.htm;.html;.csv;.pdf;.xltm;.xltx;.mht;.mhtml;.xlsb;.xlsm;.prm;.docm;.dotx;.bat;.rtf;.wps;.gif;.bmp;.jpg;.psd;.bas;.vbp;.frm;.ctl;.bin;.mp3;.wav;.ogg;.wma;.avi;.mpg;.png;.cls;.ctx;.res;.vob;.chm;.theme;.msstyles;.mid;.oca;.dat;.scr;.msc;.inf;.acm;.ax;.h;.ime;.nls;.manifest;.hlp;.vbs;.rom;.rs;drv;.cab;.zip;.rar;.tar;.img;.sln;.suo;.cd;.vb;.resx;.vbproj;.user;.settings;.myapp;.config;.cs;.csproj;.vspscc;.pfx;.7z", ";")
+        Dim Pieces() As String = Split(".exe;.dll;.ocx;.sys;.386;.adv;.ani;.bcd;.cpl;.cur;.dev;.ico;.lnk;.ini;.vxd;.doc;.docx;.fla;.xls;.xlsx;.xml;.htm;.html;.csv;.pdf;.xltm;.xltx;.mht;.mhtml;.xlsb;.xlsm;.prm;.docm;.dotx;.bat;.rtf;.wps;.gif;.bmp;.jpg;.psd;.bas;.vbp;.frm;.ctl;.bin;.mp3;.wav;.ogg;.wma;.avi;.mpg;.png;.cls;.ctx;.res;.vob;.chm;.theme;.msstyles;.mid;.oca;.dat;.scr;.msc;.inf;.acm;.ax;.h;.ime;.nls;.manifest;.hlp;.vbs;.rom;.rs;.drv;.cab;.zip;.rar;.tar;.img;.sln;.suo;.cd;.vb;.resx;.vbproj;.user;.settings;.myapp;.config;.cs;.csproj;.vspscc;.pfx;.7z", ";")
 
         Dim Pieces1() As String
 

@@ -35,6 +35,6 @@ Module GlobalVar
         ' Must run before any window is created, so it comes before Form1 is built.
         Application.SetCompatibleTextRenderingDefault(False)
         Application.EnableVisualStyles()
-        Application.Run(New Form1)
+        Application.Run(Form1)
     End Sub
 End Module

@@ -10,7 +10,7 @@ Module Module1
     Public RollBacupNoView As Boolean = False
     Public CountCore As Integer = 0
     Public LV_Border_Color As System.Drawing.Color = Drawing.Color.Gainsboro
-    Public ConfPatch As String = "data\Config.set"
+    Public ConfPatch As String = "Data\Config.set"
     ''' <summary>
     ''' WithEvents lets SearchFound receive results. Each backup run assigns a new instance, and the
     ''' handler follows it.
@@ -1862,6 +1862,7 @@ errDecode:
                         TypeMWStr = "Data"
                 End Select
                 Form7.ListView1.Items(Form7.ListView1.Items.Count - 1).SubItems.Add(1).Text = TypeMWStr
+                Form7.ListView1.Items(Form7.ListView1.Items.Count - 1).Tag = Type
             Else
                 Form7.ListView1.Items.Add(Value, 3)
                 Form7.ListView1.Items(Form7.ListView1.Items.Count - 1).SubItems.Add(1).Text = LanguageBD(295)
@@ -1899,6 +1900,7 @@ errDecode:
                                 End If
                                 If UBound(itms) = 1 Then
                                     Form7.ListView1.Items.Add(itms(0), 2)
+                                    Typerer = ""
                                     Select Case itms(1)
                                         Case "1"
                                             Typerer = "Key"
@@ -2400,10 +2402,10 @@ err_handler:
 
     ''' <summary>
     ''' Throws for a name DriveInfo does not accept, and nothing here catches it. The value is the
-    ''' space available to the current user.
+    ''' space available to the current user. Where there are no drive letters ("/" paths) the root is asked.
     ''' </summary>
     Public Function GetFreeDiskSize(ByVal DiskName As String) As Long
-        Dim MyDrive As New System.IO.DriveInfo(DiskName)
+        Dim MyDrive As New System.IO.DriveInfo(If(IO.Path.DirectorySeparatorChar = "\"c, DiskName, "/"))
         GetFreeDiskSize = MyDrive.AvailableFreeSpace
     End Function
 
@@ -2599,7 +2601,8 @@ err_handler:
         Dim newLine(0) As String
 
         backupReader = New System.IO.StreamReader(AppPath() & "Backup\Cydetra StartUP Manager.Backup")
-        line = backupReader.ReadToEnd.Split(vbCrLf)
+        ' Split takes the first character of the line end WriteLine wrote: CR on Windows, LF under Mono.
+        line = backupReader.ReadToEnd.Split(Environment.NewLine)
         backupReader.Close()
 
         ' Lines are walked from last to first, and only the first one seen for each pair of fields

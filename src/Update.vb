@@ -39,6 +39,7 @@ While reaVerLast > 0
        totreadVerLast += rV
        reaVerLast -= rV
      End While
+     responseVerLast.Close()
      Return ByteArrayToString(bndDataVerLast)
 Catch ex As Exception
 Return ""
@@ -70,6 +71,7 @@ While reaVerLast > 0
        totreadVerLast += rV
        reaVerLast -= rV
      End While
+     responseVerLast.Close()
      Return ByteArrayToString(bndDataVerLast)
 Catch ex As Exception
 Return "err"
@@ -102,6 +104,7 @@ While reaVerLast > 0
        totreadVerLast += rV
        reaVerLast -= rV
      End While
+     responseVerLast.Close()
      Return ByteArrayToString(bndDataVerLast)
 Catch ex As Exception
 Return "err"

@@ -83,6 +83,13 @@ Public Class VReg
         VALUE_NAME = &H3
         VALUE_VALUE = &H4
         WHOLE_STRING = &HB  ' Used in conjunction with other flags
+        ' History scan: passes only the VALUE_VALUE test, so each value is reported once, with
+        ' its data as text. SearchString "" matches every value.
+        AllSubKeysValues = &H4
+        ' History scan: passes the VALUE_NAME test (and so KEY_NAME, whose "*" hits the history
+        ' list skips) and the VALUE_VALUE test, so a value whose name matches is reported with its
+        ' data as text.
+        AllKeysValues = &H7
     End Enum
 
 
@@ -990,7 +997,7 @@ Public Class VReg
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows NT\CurrentVersion\SRUM") Then Continue For
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows\CurrentVersion\Component Based Servicing") Then Continue For
                 ' Deeper levels under this range are walked by this same thread.
-                EnumRegKeysT1(lKeyRoot, sSubKey & "\" & sKeyNames(lK1))
+                EnumRegKeys(lKeyRoot, vNextKey)
             End If
 
         Next
@@ -1142,7 +1149,7 @@ Public Class VReg
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Perflib") Then Continue For
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows NT\CurrentVersion\SRUM") Then Continue For
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows\CurrentVersion\Component Based Servicing") Then Continue For
-                EnumRegKeysT2(lKeyRoot, sSubKey & "\" & sKeyNames(lK1))
+                EnumRegKeys(lKeyRoot, vNextKey)
             End If
 
         Next
@@ -1297,7 +1304,7 @@ Public Class VReg
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Perflib") Then Continue For
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows NT\CurrentVersion\SRUM") Then Continue For
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows\CurrentVersion\Component Based Servicing") Then Continue For
-                EnumRegKeysT3(lKeyRoot, sSubKey & "\" & sKeyNames(lK1))
+                EnumRegKeys(lKeyRoot, vNextKey)
             End If
 
         Next
@@ -1452,7 +1459,7 @@ Public Class VReg
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Perflib") Then Continue For
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows NT\CurrentVersion\SRUM") Then Continue For
                 If LCase(vNextKey) = LCase("SOFTWARE\Microsoft\Windows\CurrentVersion\Component Based Servicing") Then Continue For
-                EnumRegKeysT4(lKeyRoot, sSubKey & "\" & sKeyNames(lK1))
+                EnumRegKeys(lKeyRoot, vNextKey)
             End If
 
         Next
@@ -1859,8 +1866,8 @@ Public Class VReg
                         End If
                         sc1 = System.Threading.SynchronizationContext.Current
 
-                        ' With a single subkey only the first thread is started.
-                        If AllCoutKeys = 1 Then
+                        ' With a single subkey the first range is empty and the second thread takes it.
+                        If AllCoutKeys = 0 Then
 
                         Else
                             If IsNothing(T1) Then
@@ -1901,8 +1908,8 @@ Public Class VReg
                             End If
                         End If
 
-                        ' The third thread starts only when there are more than two subkeys.
-                        If AllCoutKeys <= 2 Then
+                        ' With two subkeys the last range holds the second one, so this thread starts from two on.
+                        If AllCoutKeys <= 1 Then
 
                         Else
                             sc2 = System.Threading.SynchronizationContext.Current
@@ -1960,8 +1967,8 @@ Public Class VReg
                                 T2.Start()
                             End If
                         End If
-                        ' The fourth thread starts only when there are more than three subkeys.
-                        If AllCoutKeys <= 3 Then
+                        ' With two or three subkeys the last range holds the keys after the first, so its thread starts too.
+                        If AllCoutKeys <= 1 Then
 
                         Else
                             sc3 = System.Threading.SynchronizationContext.Current

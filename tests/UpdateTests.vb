@@ -1,0 +1,83 @@
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+
+Public Class UpdateTests
+    ''' <summary>
+    ''' Serves the given files (name under download/UPD, contents) from the stand-in update server and
+    ''' points the program's web requests at it, as http_proxy does in a run. It first lets the start's
+    ''' automatic check (Timer7) end and, as the Help menu does, marks an update window as open
+    ''' (ShowUPDwindow), so Timer8 opens no Form13 of its own. Dispose to undo.
+    ''' </summary>
+    Friend Shared Function Serve(ByVal files As Dictionary(Of String, Byte())) As IDisposable
+        Dim startCheck As FieldInfo = GetType(Form1).Assembly.GetType("WindowsApplication1.Update").GetField("T77", BindingFlags.NonPublic Or BindingFlags.Static)
+        App.WaitFor(Function() Not App.Form1.Timer7.Enabled AndAlso startCheck.GetValue(Nothing) Is Nothing)
+        ShowUPDwindow = 1
+        Dim root As String = Path.Combine(Path.GetTempPath(), "UpdateTestsRoot")
+        If Directory.Exists(root) Then Directory.Delete(root, True)
+        Directory.CreateDirectory(Path.Combine(root, "download", "UPD"))
+        For Each f In files
+            File.WriteAllBytes(Path.Combine(root, "download", "UPD", f.Key), f.Value)
+        Next
+        Dim server As Sockets.TcpListener = UpdateServer.Start(root, 0)
+        Dim before As IWebProxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(server.LocalEndpoint, IPEndPoint).Port & "/")
+        Return New Undo(Sub()
+                            WebRequest.DefaultWebProxy = before
+                            server.Stop()
+                            Directory.Delete(root, True)
+                            ShowUPDwindow = 0
+                        End Sub)
+    End Function
+
+    Private Class Undo
+        Implements IDisposable
+        Private ReadOnly Work As Action
+        Sub New(ByVal work As Action)
+            Me.Work = work
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Work()
+        End Sub
+    End Class
+
+    ''' <summary>UTF-16 text, as the update server's .txt files are read.</summary>
+    Friend Shared Function Utf16(ByVal s As String) As Byte()
+        Return Text.Encoding.Unicode.GetPreamble().Concat(Text.Encoding.Unicode.GetBytes(s)).ToArray()
+    End Function
+
+    ''' <summary>Clicks Form13's "update now" link (on the program's thread) as a user would.</summary>
+    Friend Shared Sub ClickUpdateNow(ByVal f As Form13)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
+    End Sub
+
+    ''' <summary>
+    ''' The server has version 9.9.9.9 and a file list naming one file that differs from the local
+    ''' copy: the check from the Help menu takes the new version and the file, Form13 shows both, and
+    ''' "update now" writes the served bytes over the local file.
+    ''' </summary>
+    <Fact>
+    Public Sub CheckFindsTheNewVersionAndUpdateNowReplacesTheFile()
+        Dim local As String = Path.Combine(AppPath(), "UpdTest.txt")
+        Dim served As Byte() = Text.Encoding.ASCII.GetBytes("new contents")
+        File.WriteAllText(local, "old")
+        Dim md5 As String = String.Concat(System.Security.Cryptography.MD5.Create().ComputeHash(served).Select(Function(b) b.ToString("X2")))
+        Using Serve(New Dictionary(Of String, Byte()) From {{"LastVer.txt", Utf16("9.9.9.9")}, {"LastVerNews.txt", Utf16("news")},
+                                                           {"LastVerFile.txt", Utf16("UpdTest.txt|1 Kb|" & md5)}, {"UpdTest.txt.update", served}})
+            ' The menu item opens Form13 as a modal dialog, which runs on while the test goes on.
+            App.Run(Sub() App.Form1.BeginInvoke(New Action(AddressOf App.Form1.CheckUpdateToolStripMenuItem.PerformClick)))
+            Dim shown As Func(Of Form13) = Function() Application.OpenForms.OfType(Of Form13)().FirstOrDefault()
+            Assert.True(App.WaitFor(Function() shown() IsNot Nothing AndAlso shown().ListView1.Items.Count > 0, 30))
+            Dim seen As String() = App.Run(Function() {LastVerOriginal, shown().Label5.Text, shown().ListView1.Items(0).Text})
+            Assert.Equal("9.9.9.9", seen(0))
+            Assert.EndsWith("9.9.9.9", seen(1))
+            Assert.Equal("UpdTest.txt", seen(2))
+
+            App.Run(Sub() ClickUpdateNow(shown()))
+            Dim written As Boolean = App.WaitFor(Function() File.ReadAllBytes(local).SequenceEqual(served), 30)
+            App.Run(Sub() shown().Close())
+            File.Delete(local)
+            Assert.True(written)
+        End Using
+    End Sub
+End Class
