@@ -152,6 +152,14 @@ Partial Public Class Form1
 
     End Sub
     ''' <summary>
+    ''' Carries a check mark of ListView3 to its row in ManualSoftInitCheck, which the backup and the
+    ''' delete read. The two rows share their Name.
+    ''' </summary>
+    Private Sub ListView3_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles ListView3.ItemChecked
+        On Error Resume Next
+        ManualSoftInitCheck.Items(e.Item.Name).Checked = e.Item.Checked
+    End Sub
+    ''' <summary>
     ''' Lists the keys found by the per-key search from mode 1. Here column 0 is the path segment
     ''' after the first backslash and column 1 the rest of the path. subkey holds the hive label,
     ''' not a key name.

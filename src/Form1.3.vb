@@ -353,9 +353,10 @@ Partial Public Class Form1
         Dim n As System.Drawing.Icon = Nothing
 
         q2 = New StreamReader(AppPath() & "Backup\Cydetra StartUP Manager.Backup")
-        ' Records are split on vbCr alone. With CRLF line ends each later record keeps a leading
-        ' vbLf, which is why the path check below strips vbLf before taking the parent folder.
-        j1 = q2.ReadToEnd.Split(CType(vbCr, Char()))
+        ' Records are split on the first character of the line end (vbCr on Windows, vbLf under
+        ' Mono). With CRLF line ends each later record keeps a leading vbLf, which is why the path
+        ' check below strips vbLf before taking the parent folder.
+        j1 = q2.ReadToEnd.Split(Environment.NewLine.Chars(0))
 
         ' The loop stops one short of the last element, the text after the final vbCr, so a record
         ' is read only if a line break follows it.

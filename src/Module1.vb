@@ -1797,11 +1797,11 @@ errDecode:
         If addInList Then
             If InitFileEX(Path) Then
                 ignoreReader = New System.IO.StreamReader(Path)
-                ' Same CR-only split as in GetIgnore: lines after the first start with LF, and the
+                ' Same split as in GetIgnore: on Windows lines after the first start with LF, and the
                 ' last piece is skipped. A match with the same value and type, compared
                 ' case-insensitively, exits before anything is written, so duplicates are never
                 ' added.
-                lines = ignoreReader.ReadToEnd.Split(vbCrLf)
+                lines = ignoreReader.ReadToEnd.Split(Environment.NewLine)
                 If TypeIGN = 0 Then
                     For Ikf = 0 To UBound(lines) - 1
                         If Trim(lines(Ikf)) <> "" Then
@@ -1882,11 +1882,11 @@ errDecode:
             Case IgnoredLoad.InListView
                 If InitFileEX(path) Then
                     objReaderIGN = New System.IO.StreamReader(path)
-                    ' Split is given vbCrLf where a Char is expected, so only CR splits. Every
-                    ' line after the first starts with LF, which is why a leading character 10 is
-                    ' stripped below. Looping to UBound - 1 skips the piece after the last line
+                    ' Split is given the line end where a Char is expected, so only its first
+                    ' character splits (CR on Windows, LF under Mono). On Windows every line after
+                    ' the first starts with LF, which is why a leading character 10 is stripped below. Looping to UBound - 1 skips the piece after the last line
                     ' break.
-                    strIGN = objReaderIGN.ReadToEnd.Split(vbCrLf)
+                    strIGN = objReaderIGN.ReadToEnd.Split(Environment.NewLine)
 
                     If TypeIGN = 0 Then
                         For Lp = 0 To UBound(strIGN) - 1
@@ -1934,7 +1934,7 @@ errDecode:
             Case IgnoredLoad.InMemory
                 If InitFileEX(path) Then
                     objReaderIGN = New System.IO.StreamReader(path)
-                    strIGN = objReaderIGN.ReadToEnd.Split(vbCrLf)
+                    strIGN = objReaderIGN.ReadToEnd.Split(Environment.NewLine)
                     objReaderIGN.Close()
                     objReaderIGN.Dispose()
                     For Lp = 0 To UBound(strIGN) - 1

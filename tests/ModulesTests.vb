@@ -7,23 +7,27 @@ Public Class ModulesTests
     Private Const ExplorerKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer"
 
     ''' <summary>
-    ''' Runs Form1's GetSettings again; the registration dialog it shows (the licence check stays
-    ''' unpassed) is closed unanswered.
+    ''' Runs Form1's GetSettings again; the registration dialogs it shows (the licence check stays
+    ''' unpassed) are closed unanswered.
     ''' </summary>
     Private Sub RunGetSettings()
+        Dim done As Boolean = False
         Dim closer As New Thread(Sub()
-                                     Dim limit As Date = Now.AddSeconds(60)
-                                     Do While Now < limit
+                                     Do Until done
                                          For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                             If TypeOf f Is Form10 AndAlso f.Visible Then f.BeginInvoke(New Action(AddressOf f.Close)) : Return
+                                             If TypeOf f Is Form10 AndAlso f.Visible Then f.BeginInvoke(New Action(AddressOf f.Close))
                                          Next
-                                         Thread.Sleep(100)
+                                         Thread.Sleep(200)
                                      Loop
                                  End Sub)
         closer.IsBackground = True
         closer.Start()
-        App.Run(Sub() GetType(Form1).GetMethod("GetSettings", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(App.Form1, Nothing))
-        closer.Join()
+        Try
+            App.Run(Sub() GetType(Form1).GetMethod("GetSettings", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(App.Form1, Nothing))
+        Finally
+            done = True
+            closer.Join()
+        End Try
     End Sub
 
     ''' <summary>"Back up history before deleting" in the settings window (Form14's default instance).</summary>
@@ -134,12 +138,16 @@ Public Class ModulesTests
                          End Function))
         Finally
             ScanHistoryCheck = savedChecks
+            ' A value is deleted only from a key that was there; Mono would write a key it was
+            ' deleted from back to disk after its tree is gone.
+            Dim madeKeys As String() = made.Where(Function(m) m IsNot Nothing).ToArray()
             For Each v As Object() In values
+                If madeKeys.Any(Function(m) (CStr(v(0)) & "\").StartsWith(m & "\", StringComparison.OrdinalIgnoreCase)) Then Continue For
                 Using k As RegistryKey = Registry.CurrentUser.OpenSubKey(CStr(v(0)), True)
                     If k IsNot Nothing Then k.DeleteValue(CStr(v(1)), False)
                 End Using
             Next
-            For Each m As String In made.Where(Function(x) x IsNot Nothing)
+            For Each m As String In madeKeys
                 Registry.CurrentUser.DeleteSubKeyTree(m, False)
             Next
         End Try

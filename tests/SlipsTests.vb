@@ -110,7 +110,7 @@ Public Class SlipsTests
                                            list.Items.Clear()
                                            AddInIgnore(file1, "HKEY_CURRENT_USER\Software\WinAppTests", "2", True, True, 0)
                                            Dim tag As String = list.Items(0).Tag
-                                           File.WriteAllText(file1, "k1‡¦‡1" & vbCrLf & "k2‡¦‡9" & vbCrLf, Text.Encoding.Unicode)
+                                           File.WriteAllText(file1, "k1‡¦‡1" & Environment.NewLine & "k2‡¦‡9" & Environment.NewLine, Text.Encoding.Unicode)
                                            list.Items.Clear()
                                            GetIgnore(file1, IgnoredLoad.InListView, 0)
                                            Return {tag, list.Items(0).SubItems(1).Text, list.Items(1).SubItems(1).Text}
