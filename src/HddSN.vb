@@ -183,6 +183,10 @@ Public Class HddSN
         Dim DataLen As Integer
         Dim I As Integer
 
+        ' Without kernel32 (Mono off Windows) no drive answers: no data, as when Windows refuses
+        ' the drive handle.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Return ""
+
         ' Offsets are byte positions in the 512-byte IDENTIFY data. Serial number is words 10-19,
         ' firmware is words 23-26 and model is words 27-46, each word holding two ASCII
         ' characters.

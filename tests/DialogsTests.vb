@@ -104,4 +104,10 @@ Public Class DialogsTests
                       Function(f) {CType(f, Form17).TextBox1, CType(f, Form17).TextBox2, CType(f, Form17).TextBox3},
                       Function(f) CType(f, Form17).Button1, Function(f) CType(f, Form17).Label7, 432)
     End Sub
+
+    ''' <summary>The hardware half of the check refuses a hardware key that nothing of this computer gives.</summary>
+    <Fact>
+    Public Sub HardwareCheckRefusesAForeignHardwareKey()
+        Assert.False(App.Run(Function() CheckHardware("NOTAHARDWAREKEY", "ABCDE-12345")))
+    End Sub
 End Class
