@@ -4,9 +4,9 @@ Public Class DiskCleanerTests
     ''' <summary>
     ''' Points the user's Temp (TEMP) at a new folder holding a 100-byte .tmp file (a checked type)
     ''' and a 50-byte .log file (unchecked), with only "User Temp" checked among the locations,
-    ''' runs the disk scan and then the given work; puts everything back afterwards.
+    ''' runs the disk scan (unless scan is False) and then the given work; puts everything back afterwards.
     ''' </summary>
-    Private Sub WithScannedTemp(ByVal work As Action(Of String, String))
+    Friend Shared Sub WithScannedTemp(ByVal work As Action(Of String, String), Optional ByVal scan As Boolean = True)
         Dim dir As String = Path.Combine(Path.GetTempPath(), "WinAppTests_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Dim tmpFile As String = Path.Combine(dir, "a.tmp")
@@ -27,7 +27,7 @@ Public Class DiskCleanerTests
             For i As Integer = 0 To UBound(ScanFileTypeCheck)
                 ScanFileTypeCheck(i) = If(ScanFileTypeList(i) = ".tmp", "1", "0")
             Next
-            App.Run(Sub() App.Form1.StartDiskCScans())
+            If scan Then App.Run(Sub() App.Form1.StartDiskCScans())
             work(tmpFile, logFile)
         Finally
             Environment.SetEnvironmentVariable("TEMP", oldTemp)
