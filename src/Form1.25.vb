@@ -70,7 +70,8 @@ Partial Public Class Form1
                     ' matches every item because InStr returns 1 for an empty search string.
                     If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                 InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                        ' Column 3 is the image index. It must therefore hold an integer string such
+                        ' Column 3 serves twice: as the image index and as the checked-state code
+                        ' tested in cases 1 and 2. It must therefore hold an integer string such
                         ' as "0" or "1"; any other text makes Convert.ToInt32 throw.
                         ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                         ' The argument to SubItems.Add only becomes the initial text, which is
@@ -96,8 +97,9 @@ Partial Public Class Form1
                     TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                     If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                 InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                        ' Only checked items pass here. In case 2 only unchecked ones pass.
-                        If ManualSoftInitCheck.Items(i).Checked Then
+                        ' Only items whose column 3 is exactly "1" pass here. In case 2 only "0"
+                        ' passes.
+                        If LCase(TempListViewSoftFind(3)) = LCase("1") Then
                             ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)
@@ -117,7 +119,7 @@ Partial Public Class Form1
                     TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                     If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                 InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                        If Not ManualSoftInitCheck.Items(i).Checked Then
+                        If LCase(TempListViewSoftFind(3)) = LCase("0") Then
                             ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                             ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)
@@ -190,7 +192,7 @@ Partial Public Class Form1
                         TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                         If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                     InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                            If ManualSoftInitCheck.Items(i).Checked Then
+                            If LCase(TempListViewSoftFind(3)) = LCase("1") Then
                                 ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)
@@ -210,7 +212,7 @@ Partial Public Class Form1
                         TempListViewSoftFind(4) = ManualSoftInitCheck.Items(i).Tag.ToString
                         If (InStr(LCase(TempListViewSoftFind(0)), LCase(TextBox3.Text)) Or
                                     InStr(LCase(TempListViewSoftFind(1)), LCase(TextBox3.Text))) Then
-                            If Not ManualSoftInitCheck.Items(i).Checked Then
+                            If LCase(TempListViewSoftFind(3)) = LCase("0") Then
                                 ListView3.Items.Add(TempListViewSoftFind(0), Convert.ToInt32(TempListViewSoftFind(3)))
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(1).Text = TempListViewSoftFind(1)
                                 ListView3.Items(ListView3.Items.Count - 1).SubItems.Add(2).Text = TempListViewSoftFind(2)

@@ -213,6 +213,8 @@ labelimg666f4500bxe:
                 End If
             End If
         Next
+        ' What remains is what the status counts.
+        AllSizeF = DiskClrAllsize
         ' The selected-size link on Form6 is refreshed only while Form6 or Form8 is open.
         If Form6.Visible Or Form8.Visible Then Form6.LinkLabel32.Text = LanguageBD(203) & ": " & GetSize(DiskClrAllSelSize)
         ProgressBar6.Value = ProgressBar6.Maximum
@@ -227,9 +229,21 @@ label83239A74120389A:
         If e.Button <> MouseButtons.Right Then GoTo label8323384543892AD
         ' Each ignore option is hidden when the column it would add is blank. The menu opens only
         ' on a right-click with exactly one item selected.
-        If Trim(ListView1.SelectedItems(0).SubItems(2).Text) = "" Then ToolStripMenuItem2.Visible = False Else : ToolStripMenuItem2.Visible = True
-        If Trim(ListView1.SelectedItems(0).SubItems(1).Text) = "" Then ToolStripMenuItem4.Visible = False Else : ToolStripMenuItem4.Visible = True
-        If Trim(ListView1.SelectedItems(0).Text) = "" Then ToolStripMenuItem3.Visible = False Else : ToolStripMenuItem3.Visible = True
+        If Trim(ListView1.SelectedItems(0).SubItems(2).Text) = "" Then
+            ToolStripMenuItem2.Visible = False
+        Else
+            ToolStripMenuItem2.Visible = True
+        End If
+        If Trim(ListView1.SelectedItems(0).SubItems(1).Text) = "" Then
+            ToolStripMenuItem4.Visible = False
+        Else
+            ToolStripMenuItem4.Visible = True
+        End If
+        If Trim(ListView1.SelectedItems(0).Text) = "" Then
+            ToolStripMenuItem3.Visible = False
+        Else
+            ToolStripMenuItem3.Visible = True
+        End If
         ContextMenuStrip1.Show(ListView1, New Point(e.X, e.Y))
 label8323384543892AD:
     End Sub

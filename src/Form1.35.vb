@@ -156,6 +156,8 @@ Partial Public Class Form1
         Dim Found(UBound(ApiFindF.TempArr9) - 1) As ListViewItem
         Array.Copy(ApiFindF.TempArr9, Found, Found.Length)
         ListView9.Items.AddRange(Found)
+        ' Emptied, TempArr9 lets UpdateDCInfo count the list, which a clean shortens.
+        ReDim ApiFindF.TempArr9(-1)
         UpdateDCInfo()
         ProgressBar6.Style = ProgressBarStyle.Blocks
         ProgressBar6.Visible = False

@@ -49,23 +49,36 @@ Public Class DiskCleanerTests
                         End Sub)
     End Sub
 
+    ''' <summary>The toolbar Delete removes the checked file; the status then counts what is left.</summary>
     <Fact>
-    Public Sub CleaningDeletesTheCheckedFiles()
+    Public Sub CleaningDeletesTheCheckedFilesAndTheStatusCountsTheRest()
         WithScannedTemp(Sub(tmpFile, logFile)
+                            Dim keptFile As String = Path.Combine(Path.GetDirectoryName(tmpFile), "c.tmp")
+                            File.WriteAllBytes(keptFile, New Byte(29) {})
                             Dim saved As String = SettingAPP(22)
                             Try
                                 ' "0" deletes for good instead of using the recycle bin.
                                 SettingAPP(22) = "0"
-                                Dim left As Integer = App.Run(Function()
-                                                                  App.Form1.ClearDiskJ()
-                                                                  Return App.Form1.ListView9.Items.Count
-                                                              End Function)
-                                Assert.Equal(0, left)
+                                App.Run(Sub()
+                                            App.Form1.StartDiskCScans()
+                                            App.Form1.ListView9.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(1).Text = keptFile).Checked = False
+                                            App.Form1.TabControl1.SelectedIndex = 1
+                                            App.Form1.BeginInvoke(New Action(AddressOf App.Form1.ToolStripButton1.PerformClick))
+                                        End Sub)
+                                ' Unregistered, the delete ends with the registration dialog, closed unanswered.
+                                Assert.True(App.WaitFor(Function()
+                                                            Dim nag As Form10 = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
+                                                            If nag IsNot Nothing Then nag.Close()
+                                                            Return nag IsNot Nothing
+                                                        End Function))
+                                Dim status As String = App.Run(Function() App.Form1.ToolStripLabel2.Text)
                                 Assert.False(File.Exists(tmpFile))
+                                Assert.True(File.Exists(keptFile))
                                 Assert.True(File.Exists(logFile))
+                                Assert.Equal(LanguageBD(164) & " 1 | " & GetSize(30), status)
                             Finally
                                 SettingAPP(22) = saved
                             End Try
-                        End Sub)
+                        End Sub, scan:=False)
     End Sub
 End Class

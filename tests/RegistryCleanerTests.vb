@@ -87,4 +87,26 @@ Public Class RegistryCleanerTests
             Registry.CurrentUser.DeleteSubKeyTree(AppKey, False)
         End Try
     End Sub
+
+    ''' <summary>A right-click on a row whose value data is blank leaves "Add Value data" out of the ignore menu.</summary>
+    <Fact>
+    Public Sub RightClickHidesTheIgnoreOptionOfABlankColumn()
+        Dim shown As Boolean() = App.Run(Function()
+                                             Dim f As Form1 = App.Form1
+                                             Dim row As ListViewItem = f.ListView1.Items.Add("name")
+                                             row.SubItems.Add("")
+                                             row.SubItems.Add("HKEY_CURRENT_USER\Software\WinAppTestsIgnore")
+                                             Try
+                                                 For Each r As ListViewItem In f.ListView1.Items
+                                                     r.Selected = r Is row
+                                                 Next
+                                                 GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ListView1, {New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0)})
+                                                 f.ContextMenuStrip1.Close()
+                                                 Return {f.ToolStripMenuItem2.Available, f.ToolStripMenuItem4.Available, f.ToolStripMenuItem3.Available}
+                                             Finally
+                                                 row.Remove()
+                                             End Try
+                                         End Function)
+        Assert.Equal({True, False, True}, shown)
+    End Sub
 End Class
