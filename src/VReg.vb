@@ -1523,51 +1523,52 @@ Public Class VReg
             ' If searching for value names or values
             If (mvarSearchFlags And SEARCH_FLAGS.VALUE_NAME) = SEARCH_FLAGS.VALUE_NAME Or (mvarSearchFlags And SEARCH_FLAGS.VALUE_VALUE) = SEARCH_FLAGS.VALUE_VALUE Then
 
+                ' The data goes with a name hit as with a data hit.
+                sVal = ""
+                ' Get value type for more information in the event
+                Select Case vCon.GetValueKind(sValName)
+                    Case RegistryValueKind.String
+                        sVal = vCon.GetValue(sValName).ToString
+                    Case RegistryValueKind.DWord, RegistryValueKind.QWord
+                        sVal = vCon.GetValue(sValName).ToString
+                    Case RegistryValueKind.Binary
+                        Dim bytAscII(255) As Byte
+                        Dim I As Long
+                        bytAscII = vCon.GetValue(sValName)
+                        If UBound(bytAscII) < 256 Then
+                            For I = 0 To UBound(bytAscII)
+                                sVal = sVal & Right("00" & Hex(bytAscII(I)), 2) & " "
+                            Next
+                        Else
+                            For I = 0 To 255
+                                sVal = sVal & Right("00" & Hex(bytAscII(I)), 2) & " "
+                            Next
+                        End If
+                        sVal = Left(sVal, Len(sVal) - 1)
+                    Case RegistryValueKind.ExpandString
+                        sVal = vCon.GetValue(sValName).ToString
+                    Case RegistryValueKind.MultiString
+                        Dim MltArr() As String = vCon.GetValue(sValName, {""})
+                        Dim MltEndIndex As Integer
+                        Dim I As Integer
+                        ' All entries are kept here, with no 256 cap.
+                        MltEndIndex = MltArr.Length - 1
+
+                        For I = 0 To MltEndIndex
+                            If I = 0 Then
+                                sVal = MltArr(I)
+                            Else
+                                sVal = sVal & "‡|‡" & MltArr(I)
+                            End If
+                        Next
+                End Select
+
                 If (mvarSearchFlags And SEARCH_FLAGS.VALUE_VALUE) = SEARCH_FLAGS.VALUE_VALUE Then
                     ' The data test uses GetValue(...).ToString. Strings are tested as they are
                     ' and DWord and QWord as decimal text. Binary and MultiString give their array
                     ' type name ("System.Byte[]", "System.String[]"), and that name is what gets
                     ' tested.
                     If CheckMatching(vCon.GetValue(sValName).ToString) Then
-                        sVal = ""
-                        ' Get value type for more information in the event
-                        Select Case vCon.GetValueKind(sValName)
-                            Case RegistryValueKind.String
-                                sVal = vCon.GetValue(sValName).ToString
-                            Case RegistryValueKind.DWord
-                                sVal = vCon.GetValue(sValName).ToString
-                            Case RegistryValueKind.Binary
-                                Dim bytAscII(255) As Byte
-                                Dim I As Long
-                                bytAscII = vCon.GetValue(sValName)
-                                If UBound(bytAscII) < 256 Then
-                                    For I = 0 To UBound(bytAscII)
-                                        sVal = sVal & Right("00" & Hex(bytAscII(I)), 2) & " "
-                                    Next
-                                Else
-                                    For I = 0 To 255
-                                        sVal = sVal & Right("00" & Hex(bytAscII(I)), 2) & " "
-                                    Next
-                                End If
-                                sVal = Left(sVal, Len(sVal) - 1)
-                            Case RegistryValueKind.ExpandString
-                                sVal = vCon.GetValue(sValName).ToString
-                            Case RegistryValueKind.MultiString
-                                Dim MltArr() As String = vCon.GetValue(sValName, {""})
-                                Dim MltEndIndex As Integer
-                                Dim I As Integer
-                                ' All entries are kept here, with no 256 cap.
-                                MltEndIndex = MltArr.Length - 1
-
-                                For I = 0 To MltEndIndex
-                                    If I = 0 Then
-                                        sVal = MltArr(I)
-                                    Else
-                                        sVal = sVal & "‡|‡" & MltArr(I)
-                                    End If
-                                Next
-                        End Select
-
                         ' The path is sSubKey rather than a child path, because the value belongs
                         ' to the start key.
                         RaiseEvent SearchFound(RootKeyName(lKeyRoot), sSubKey, sValName, sVal, FOUND_WHERE.FOUND_IN_VALUE_VALUE, vCon.GetValueKind(sValName).ToString)

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Microsoft.Win32
 
 Public Class RescueTests
@@ -43,6 +44,79 @@ Public Class RescueTests
         Finally
             App.Run(Sub() SettingAPP(27) = backupSetting)
             Registry.CurrentUser.CreateSubKey(Run).DeleteValue("WinAppTestsRescue", False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Restores, from the Rescue Center, the newest backup of a category (ComboBox1 index) that
+    ''' was not among the files before.
+    ''' </summary>
+    Private Shared Sub RestoreNewBackup(ByVal category As Integer, ByVal before As String())
+        App.Run(Sub()
+                    Dim f As Form16 = Global.WindowsApplication1.My.MyProject.Forms.Form16
+                    f.Show()
+                    f.ComboBox1.SelectedIndex = category
+                    f.ListView2.Items.Cast(Of ListViewItem)().Single(Function(i) Not before.Contains(CType(i.Tag, String())(0))).Selected = True
+                    f.Button1.PerformClick()
+                    f.Close()
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A Paint recent file (found by its value name) deleted on the History tab and a software key
+    ''' holding a QWORD value deleted on the Manual Cleaning tab come back with their data.
+    ''' </summary>
+    <Fact>
+    Public Sub RestoresHistoryValueAndSoftwareKeyWithTheirData()
+        Const Paint As String = "Software\Microsoft\Windows\CurrentVersion\Applets\Paint\Recent File List"
+        Const Soft As String = "Software\WinAppTestsQword"
+        Assert.True(App.WaitFor(Function() CydetraProgLoadComplete = 7))
+        Registry.CurrentUser.CreateSubKey(Paint).SetValue("File1", "C:\pics\a.bmp")
+        Registry.CurrentUser.CreateSubKey(Soft).SetValue("q", 1234567890123L, RegistryValueKind.QWord)
+        Dim backups As String() = Directory.GetFiles(AppPath() & "Backup")
+        Dim checks As String() = CType(ScanHistoryCheck.Clone(), String())
+        Dim settings As String() = CType(SettingAPP.Clone(), String())
+        Try
+            For i As Integer = 0 To UBound(ScanHistoryCheck)
+                ScanHistoryCheck(i) = If(i = 9, "1", "0")
+            Next
+            SettingAPP(23) = "1" : SettingAPP(24) = "1"
+            App.Run(Sub() App.Form1.StartHistoryScans())
+            Assert.True(App.WaitFor(Function() App.Form1.ListView7.Items.Cast(Of ListViewItem)().Any(Function(r) r.SubItems(1).Text = "File1")))
+            App.Run(Sub()
+                        For Each r As ListViewItem In App.Form1.ListView7.Items
+                            r.Checked = r.SubItems(1).Text = "File1"
+                        Next
+                        App.Form1.TabControl1.SelectedIndex = 2
+                        App.Form1.ToolStripButton1.PerformClick()
+                        App.Form1.SoftwareKeys()
+                        App.Form1.ListView3.Items.Cast(Of ListViewItem)().First(Function(i) LCase(i.SubItems(1).Text) = "winapptestsqword").Checked = True
+                        App.Form1.TabControl1.SelectedIndex = 3
+                        App.Form1.BeginInvoke(New Action(AddressOf App.Form1.ToolStripButton1.PerformClick))
+                    End Sub)
+            ' Unregistered, the delete ends with the registration dialog, closed unanswered.
+            Assert.True(App.WaitFor(Function()
+                                        Dim nag As Form10 = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
+                                        If nag IsNot Nothing Then nag.Close()
+                                        Return nag IsNot Nothing
+                                    End Function))
+            Assert.Null(Registry.CurrentUser.OpenSubKey(Paint).GetValue("File1"))
+            Assert.Null(Registry.CurrentUser.OpenSubKey(Soft))
+
+            RestoreNewBackup(2, backups)
+            RestoreNewBackup(3, backups)
+            Assert.Equal("C:\pics\a.bmp", Registry.CurrentUser.OpenSubKey(Paint).GetValue("File1"))
+            Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(Soft)
+            Assert.Equal(1234567890123L, key.GetValue("q"))
+            Assert.Equal(RegistryValueKind.QWord, key.GetValueKind("q"))
+        Finally
+            ScanHistoryCheck = checks
+            SettingAPP = settings
+            For Each f As String In Directory.GetFiles(AppPath() & "Backup").Except(backups)
+                File.Delete(f)
+            Next
+            Registry.CurrentUser.DeleteSubKeyTree(Paint, False)
+            Registry.CurrentUser.DeleteSubKeyTree(Soft, False)
         End Try
     End Sub
 End Class
