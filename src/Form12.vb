@@ -1275,7 +1275,7 @@ Public Class Form12
                 ' listed.
                 If InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\Reg_Backup_")) <> 0 Or InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\RollBack")) <> 0 Then
                     If InitFileEX(Dirs_name & "\Backup.inf") Then
-                        ListView1.Items.Add(GetLastKeyInPath(Dirs_name), 2)
+                        ListView1.Items.Add(GetLastKeyInPath(Replace(Dirs_name, "/", "\")), 2)
                         ListView1.Items(ListView1.Items.Count - 1).Tag = Dirs_name
                         ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(1).Text = sGetINI(Dirs_name & "\Backup.inf", "Inf", "Type", "")
                         ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(2).Text = sGetINI(Dirs_name & "\Backup.inf", "Inf", "Time", "")
@@ -1301,7 +1301,7 @@ Public Class Form12
                 If InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\Reg_Backup_")) <> 0 Or InStr(LCase(Replace(Dirs_name, "/", "\")), LCase("\RollBack")) <> 0 Then
                     If InitFileEX(Dirs_name & "\Backup.inf") Then
                         ListViewName1 = ListView1       ' AddItem1
-                        AddItem1(GetLastKeyInPath(Dirs_name), sGetINI(Dirs_name & "\Backup.inf", "Inf", "Type", ""), sGetINI(Dirs_name & "\Backup.inf", "Inf", "Time", ""), sGetINI(Dirs_name & "\Backup.inf", "Inf", "User", ""), Dirs_name)    'AddItem1
+                        AddItem1(GetLastKeyInPath(Replace(Dirs_name, "/", "\")), sGetINI(Dirs_name & "\Backup.inf", "Inf", "Type", ""), sGetINI(Dirs_name & "\Backup.inf", "Inf", "Time", ""), sGetINI(Dirs_name & "\Backup.inf", "Inf", "User", ""), Dirs_name)    'AddItem1
                     End If
                 End If
             End If

@@ -1994,7 +1994,7 @@ errDecode:
         Dim strAddLang As String
         If InitFileEX(path) Then
             For Each strPath In My.Computer.FileSystem.GetFiles(path)
-                SHr = strPath.LastIndexOf("\")
+                SHr = strPath.LastIndexOfAny("\/".ToCharArray)
                 strAddLang = Right(strPath, Len(strPath) - SHr - 1)
                 If LCase(Mid(strAddLang, Len(strAddLang) - 3, 4)) = LCase(".lng") Then
                     ReDim Preserve GlobalVar.LanguageList(UBound(GlobalVar.LanguageList) + 1)

@@ -61,6 +61,45 @@ Public Class ModulesTests
     End Sub
 
     ''' <summary>
+    ''' A translation in Data\Language is listed in the settings under its name; choosing it
+    ''' relabels the main window and saves that name.
+    ''' </summary>
+    <Fact>
+    Public Sub LanguageChosenInSettingsIsAppliedAndSavedByName()
+        Dim conf As String = AppPath() & "Data\Config.set"
+        Dim savedConf As Byte() = If(File.Exists(conf), File.ReadAllBytes(conf), Nothing)
+        ' GetSettings lists AppPath() & "\Data\Language", the language is read from LangPath: the
+        ' same folder, but under the test host AppPath() has no trailing separator.
+        Dim lngs As String() = {AppPath() & "\Data\Language\Testish.lng", LangPath & "\Testish.lng"}
+        For Each lng As String In lngs
+            Directory.CreateDirectory(Replace(lng, "\Testish.lng", ""))
+            File.WriteAllText(lng, "[Translate]" & vbCrLf & "229=Testish rescue" & vbCrLf)
+        Next
+        Try
+            RunGetSettings()
+            Dim caption As String = App.Run(Function()
+                                                Global.WindowsApplication1.My.MyProject.Forms.Form14 = Nothing
+                                                Dim f As Form14 = Global.WindowsApplication1.My.MyProject.Forms.Form14
+                                                f.Show()
+                                                f.ComboBox6.SelectedItem = "Testish"
+                                                Return App.Form1.ToolStripMenuItem5.Text
+                                            End Function)
+            Assert.Equal("Testish rescue", caption)
+            Assert.Equal("Testish", sGetINI(conf, "Language", "Name", ""))
+        Finally
+            App.Run(Sub()
+                        Dim f As Form14 = Global.WindowsApplication1.My.MyProject.Forms.Form14
+                        f.ComboBox6.SelectedItem = "English [Default]"
+                        f.Close()
+                    End Sub)
+            For Each lng As String In lngs
+                File.Delete(lng)
+            Next
+            If savedConf Is Nothing Then File.Delete(conf) Else File.WriteAllBytes(conf, savedConf)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Clicks the column header of the uninstall list over three rows and returns the names in
     ''' the order shown; the column was sorted descending before, so the click sorts ascending.
     ''' </summary>

@@ -53,6 +53,7 @@ Public Class RegBackupTests
                                              Dim sMade As String = Replace(CStr(Field("FullBackUpPath")), "/", "\")
                                              Dim item As ListViewItem = F12.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) Replace(CStr(i.Tag), "/", "\") = sMade)
                                              Assert.Equal("Reg", item.SubItems(1).Text)
+                                             Assert.Equal(Path.GetFileName(CStr(item.Tag)), item.Text)
                                              item.Checked = True
                                              Return CStr(item.Tag)
                                          End Function)
