@@ -80,4 +80,35 @@ Public Class UpdateTests
             Assert.True(written)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' An update carrying the program's own file, as the program's own process runs it (the helper is
+    ''' started under the program's file name): the new file stands under the program's name and the
+    ''' running one is kept as .exe.old.
+    ''' </summary>
+    <Fact>
+    Public Sub UpdateNowReplacesTheProgramsOwnFile()
+        Dim name As String = Path.GetFileName(GetType(Form1).Assembly.Location)
+        Dim program As String = Path.Combine(AppPath(), name)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "UpdateTestsApp")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        Dim served As Byte() = Text.Encoding.ASCII.GetBytes("new program")
+        Try
+            File.Copy(Path.Combine(AppPath(), "UpdateHarness.exe"), Path.Combine(dir, name))
+            Using Serve(New Dictionary(Of String, Byte()) From {{name & ".update", served}})
+                Dim start As New ProcessStartInfo("mono", """" & Path.Combine(dir, name) & """ """ & program & """ """ & name & """") With {.UseShellExecute = False}
+                start.EnvironmentVariables("http_proxy") = CType(WebRequest.DefaultWebProxy, WebProxy).Address.ToString()
+                ' The program's libraries are found where it was built.
+                start.EnvironmentVariables("MONO_PATH") = AppPath()
+                Using child As Process = Process.Start(start)
+                    Assert.True(child.WaitForExit(60000))
+                End Using
+            End Using
+            Assert.Equal(served, File.ReadAllBytes(Path.Combine(dir, name)))
+            Assert.True(File.Exists(Path.Combine(dir, name & ".old")))
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
 End Class
