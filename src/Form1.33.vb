@@ -502,7 +502,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ClickModeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ClickModeToolStripMenuItem.Click
+    Private Sub ClickModeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ClickModeToolStripMenuItem.Click, ToolStripMenuItem13.Click
         On Error Resume Next
         Start1Click()
     End Sub
@@ -511,7 +511,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click, ToolStripMenuItem14.Click
         Form16.ShowDialog(Me)
         Form16.Dispose()
     End Sub
@@ -520,7 +520,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click, ToolStripMenuItem15.Click
         On Error Resume Next
         ' The current view is kept in PreTabView before CurrentTabView is set to 100 while Form14
         ' is open.
@@ -595,7 +595,7 @@ Partial Public Class Form1
             myPen.Dispose()
         End If
     End Sub
-    Sub ChangeHPIC()
+    Sub ChangeHPIC() Handles PictureBox1.DoubleClick, PictureBox3.DoubleClick
         On Error Resume Next
         ' This runs only when SettingAPP(52) is "1". The new index is saved to the INI and then
         ' applied with SetHeaders.
