@@ -35,6 +35,15 @@ Public Module App
         Return False
     End Function
 
+    ''' <summary>Waits for the registration dialog that the unregistered copy shows after some jobs, and closes it unanswered.</summary>
+    Public Function CloseRegistrationDialog() As Boolean
+        Return WaitFor(Function()
+                           Dim nag As Form10 = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
+                           If nag IsNot Nothing Then nag.Close()
+                           Return nag IsNot Nothing
+                       End Function)
+    End Function
+
     Private Sub Start()
         If Main IsNot Nothing Then Return
         UiThread = New Thread(AddressOf GlobalVar.Main)

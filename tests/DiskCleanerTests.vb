@@ -66,11 +66,7 @@ Public Class DiskCleanerTests
                                             App.Form1.BeginInvoke(New Action(AddressOf App.Form1.ToolStripButton1.PerformClick))
                                         End Sub)
                                 ' Unregistered, the delete ends with the registration dialog, closed unanswered.
-                                Assert.True(App.WaitFor(Function()
-                                                            Dim nag As Form10 = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
-                                                            If nag IsNot Nothing Then nag.Close()
-                                                            Return nag IsNot Nothing
-                                                        End Function))
+                                Assert.True(App.CloseRegistrationDialog())
                                 Dim status As String = App.Run(Function() App.Form1.ToolStripLabel2.Text)
                                 Assert.False(File.Exists(tmpFile))
                                 Assert.True(File.Exists(keptFile))

@@ -78,11 +78,7 @@ Public Class OneClickTests
                         Assert.Null(k.GetValue("WinAppTests.NoSuchProgId"))
                     End Using
                     App.Run(Sub() Global.WindowsApplication1.My.MyProject.Forms.Form6.Button1.PerformClick())
-                    Assert.True(App.WaitFor(Function()
-                                                Dim nag As Form10 = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
-                                                If nag IsNot Nothing Then nag.Close()
-                                                Return nag IsNot Nothing
-                                            End Function))
+                    Assert.True(App.CloseRegistrationDialog())
                     Assert.Equal(8, ExtF1)
                     Assert.True(App.WaitFor(Function() App.Form1.Visible))
                 End Sub, False)

@@ -95,11 +95,7 @@ Public Class RescueTests
                         App.Form1.BeginInvoke(New Action(AddressOf App.Form1.ToolStripButton1.PerformClick))
                     End Sub)
             ' Unregistered, the delete ends with the registration dialog, closed unanswered.
-            Assert.True(App.WaitFor(Function()
-                                        Dim nag As Form10 = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
-                                        If nag IsNot Nothing Then nag.Close()
-                                        Return nag IsNot Nothing
-                                    End Function))
+            Assert.True(App.CloseRegistrationDialog())
             Assert.Null(Registry.CurrentUser.OpenSubKey(Paint).GetValue("File1"))
             Assert.Null(Registry.CurrentUser.OpenSubKey(Soft))
 
