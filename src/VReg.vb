@@ -560,7 +560,7 @@ Public Class VReg
                         Select Case vTest.GetValueKind(sValName)
                             Case RegistryValueKind.String
                                 sVal = vTest.GetValue(sValName).ToString
-                            Case RegistryValueKind.DWord
+                            Case RegistryValueKind.DWord, RegistryValueKind.QWord
                                 sVal = vTest.GetValue(sValName).ToString
                             ' The hex text is what gets tested, so a search for "0A FF" matches a
                             ' value holding the bytes 10 and 255. Every byte is formatted. The

@@ -63,16 +63,18 @@ Public Class RescueTests
     End Sub
 
     ''' <summary>
-    ''' A Paint recent file (found by its value name) deleted on the History tab and a software key
-    ''' holding a QWORD value deleted on the Manual Cleaning tab come back with their data.
+    ''' A Paint recent file (found by its value name) deleted on the History tab and a vendor's
+    ''' software key holding QWORD values, in it and in a subkey, deleted on the Manual Cleaning tab
+    ''' come back with their data.
     ''' </summary>
     <Fact>
     Public Sub RestoresHistoryValueAndSoftwareKeyWithTheirData()
         Const Paint As String = "Software\Microsoft\Windows\CurrentVersion\Applets\Paint\Recent File List"
-        Const Soft As String = "Software\WinAppTestsQword"
+        Const Soft As String = "Software\WinAppTestsVendor\Qword"
         Assert.True(App.WaitFor(Function() CydetraProgLoadComplete = 7))
         Registry.CurrentUser.CreateSubKey(Paint).SetValue("File1", "C:\pics\a.bmp")
         Registry.CurrentUser.CreateSubKey(Soft).SetValue("q", 1234567890123L, RegistryValueKind.QWord)
+        Registry.CurrentUser.CreateSubKey(Soft & "\Sub").SetValue("q", 98765L, RegistryValueKind.QWord)
         Dim backups As String() = Directory.GetFiles(AppPath() & "Backup")
         Dim checks As String() = CType(ScanHistoryCheck.Clone(), String())
         Dim settings As String() = CType(SettingAPP.Clone(), String())
@@ -90,7 +92,7 @@ Public Class RescueTests
                         App.Form1.TabControl1.SelectedIndex = 2
                         App.Form1.ToolStripButton1.PerformClick()
                         App.Form1.SoftwareKeys()
-                        App.Form1.ListView3.Items.Cast(Of ListViewItem)().First(Function(i) LCase(i.SubItems(1).Text) = "winapptestsqword").Checked = True
+                        App.Form1.ListView3.Items.Cast(Of ListViewItem)().First(Function(i) LCase(i.Text) = "winapptestsvendor").Checked = True
                         App.Form1.TabControl1.SelectedIndex = 3
                         App.Form1.BeginInvoke(New Action(AddressOf App.Form1.ToolStripButton1.PerformClick))
                     End Sub)
@@ -105,6 +107,7 @@ Public Class RescueTests
             Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(Soft)
             Assert.Equal(1234567890123L, key.GetValue("q"))
             Assert.Equal(RegistryValueKind.QWord, key.GetValueKind("q"))
+            Assert.Equal(98765L, Registry.CurrentUser.OpenSubKey(Soft & "\Sub").GetValue("q"))
         Finally
             ScanHistoryCheck = checks
             SettingAPP = settings
@@ -112,7 +115,7 @@ Public Class RescueTests
                 File.Delete(f)
             Next
             Registry.CurrentUser.DeleteSubKeyTree(Paint, False)
-            Registry.CurrentUser.DeleteSubKeyTree(Soft, False)
+            Registry.CurrentUser.DeleteSubKeyTree("Software\WinAppTestsVendor", False)
         End Try
     End Sub
 End Class
