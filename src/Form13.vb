@@ -18,6 +18,7 @@ Public Class Form13
     Dim nRead As Integer = 0 'Переменная используется для записи прочитанных байтов
     Dim AllFileSizeWeb As Long = 0 'Сюда будет записана суммарная длина всех скачиваемых файлов, так как мы во время обновления скачиваем сразу кучу файлов и только после скачивания последнего сообщаем в прогресс бар 100 % именно по этой переменной будем определять процент
     Dim curDownFile As String = "ok" ' Переменная будет хранить текущий скачиваемый файл, чтобы после ошибки при корректном прекращении скачивания - удалять его и не замусоривать 
+    Dim ProcName As String = System.Diagnostics.Process.GetCurrentProcess.ProcessName 'The program's name, taken before an update renames its file
 
 
 
@@ -317,8 +318,8 @@ Public Class Form13
                     'После полного скачивания - сбрасываем эту переменную 
                     curDownFile = "ok"
                     If ErrDownload = 0 Then
-                        My.Computer.FileSystem.RenameFile(AppPath() & System.Diagnostics.Process.GetCurrentProcess.ProcessName & ".exe", System.Diagnostics.Process.GetCurrentProcess.ProcessName & ".exe.old")
-                        My.Computer.FileSystem.RenameFile(AppPath() & System.Diagnostics.Process.GetCurrentProcess.ProcessName & ".exe.Update", System.Diagnostics.Process.GetCurrentProcess.ProcessName & ".exe")
+                        My.Computer.FileSystem.RenameFile(AppPath() & ProcName & ".exe", ProcName & ".exe.old")
+                        My.Computer.FileSystem.RenameFile(AppPath() & ProcName & ".exe.Update", ProcName & ".exe")
                     End If
                 Else
                     'Проверяем - существует ли файл с таким именем и расширением *.old, если существует - удаляем его:
@@ -504,7 +505,7 @@ Public Class Form13
     '12 - Кликнули по ссылке Закрыть Dorretro Cleaner и запустить его после обновления
     Private Sub LinkLabel5_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel5.LinkClicked
         On Error Resume Next
-        System.Diagnostics.Process.Start(AppPath() & System.Diagnostics.Process.GetCurrentProcess.ProcessName & ".exe")
+        System.Diagnostics.Process.Start(AppPath() & ProcName & ".exe")
         System.Diagnostics.Process.GetCurrentProcess.Kill()
 
     End Sub

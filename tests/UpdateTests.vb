@@ -89,13 +89,15 @@ Public Class UpdateTests
     <Fact>
     Public Sub UpdateNowReplacesTheProgramsOwnFile()
         Dim name As String = Path.GetFileName(GetType(Form1).Assembly.Location)
-        Dim program As String = Path.Combine(AppPath(), name)
         Dim dir As String = Path.Combine(Path.GetTempPath(), "UpdateTestsApp")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
         Directory.CreateDirectory(dir)
         Dim served As Byte() = Text.Encoding.ASCII.GetBytes("new program")
         Try
             File.Copy(Path.Combine(AppPath(), "UpdateHarness.exe"), Path.Combine(dir, name))
+            ' Loaded from a copy under another name, so the only file under the program's name is the one the update renames.
+            Dim program As String = Path.Combine(dir, "Program.bin")
+            File.Copy(Path.Combine(AppPath(), name), program)
             Using Serve(New Dictionary(Of String, Byte()) From {{name & ".update", served}})
                 Dim start As New ProcessStartInfo("mono", """" & Path.Combine(dir, name) & """ """ & program & """ """ & name & """") With {.UseShellExecute = False}
                 start.EnvironmentVariables("http_proxy") = CType(WebRequest.DefaultWebProxy, WebProxy).Address.ToString()
