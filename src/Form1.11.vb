@@ -551,7 +551,7 @@ Partial Public Class Form1
 ' Reached when the key lookup raises. The stored number is then used as a plain position in the
 ' mirror list.
 SIOp11:
-        AutoScanErrInitCheck.Items(SIOp12).Checked = False
+        AutoScanErrInitCheck.Items(SIOp12).Checked = (e.NewValue = CheckState.Checked)
     End Sub
 
 
