@@ -323,7 +323,7 @@ Partial Public Class Form1
                         CheckIgnorePlus = True
                         Return CheckIgnorePlus
                     End If
-                    If LCase(Key).IndexOf(LCase("ActiveX Combatibility")) > 0 Then
+                    If LCase(Key).IndexOf(LCase("ActiveX Compatibility")) > 0 Then
                         CheckIgnorePlus = True
                         Return CheckIgnorePlus
                     End If
