@@ -61,8 +61,8 @@ nxt:
         AllPaths(0) = System.Environment.SystemDirectory
         AllPaths(1) = My.Computer.FileSystem.GetParentPath(System.Environment.SystemDirectory)
         AllPaths(2) = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles)
-        ' This is derived by suffixing, so "C:\Program Files" becomes "C:\Program Files (x86)".
-        AllPaths(3) = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles) & " (x86)"
+        ' This is the other Program Files folder, so "C:\Program Files" pairs with "C:\Program Files (x86)".
+        AllPaths(3) = If(System.Environment.Is64BitProcess, System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFilesX86), If(System.Environment.GetEnvironmentVariable("ProgramW6432"), AllPaths(2) & " (x86)"))
         AllPaths(4) = My.Computer.FileSystem.GetParentPath(System.Environment.SystemDirectory) & "\fonts"
         AllPaths(5) = Path.GetTempPath
         AllPaths(6) = My.Computer.FileSystem.GetParentPath(System.Environment.SystemDirectory) & "\SysWOW64"
