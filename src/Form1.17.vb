@@ -521,6 +521,7 @@ Partial Public Class Form1
             ' skips. A blank entry leaves the control's existing text.
             For Each ctrl As Control In EnumerateAllControlsOnAForm(Me)
                 If ctrl.Tag <> "" Then
+                    tio = ""
                     tio = LanguageBD(ctrl.Tag)
                     If Trim(tio) <> "" Then ctrl.Text = tio
                 End If
@@ -746,6 +747,7 @@ Partial Public Class Form1
         ' implicitly, and blank entries leave the item's text alone.
         For teo = 0 To ToolStrip1.Items.Count - 1
             If ToolStrip1.Items(teo).Tag <> "" Then
+                tuo = ""
                 tuo = LanguageBD(ToolStrip1.Items(teo).Tag)
                 If Trim(tuo) <> "" Then ToolStrip1.Items(teo).Text = tuo
             End If
