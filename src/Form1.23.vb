@@ -50,7 +50,7 @@ Partial Public Class Form1
                             pointsINLEN = Len("Software\Wow6432Node")
                             If LCase(Mid$(subkeyTREE, 1, pointsINLEN)) = LCase("Software\Wow6432Node") Then
                                 win64bit = 64
-                                subkeyTREE = "Software" & Mid$(subkeyTREE, pointsINLEN, Len(subkeyTREE) - pointsINLEN + 1)
+                                subkeyTREE = "Software" & Mid$(subkeyTREE, pointsINLEN + 1, Len(subkeyTREE) - pointsINLEN)
                             End If
                         End If
                         ' Column 0 holds LanguageBD(5) and image 0, which marks HKCU. Column 1
@@ -113,7 +113,7 @@ Partial Public Class Form1
                             pointsINLEN = Len("Software\Wow6432Node")
                             If LCase(Mid$(subkeyTREE, 1, pointsINLEN)) = LCase("Software\Wow6432Node") Then
                                 win64bit = 64
-                                subkeyTREE = "Software" & Mid$(subkeyTREE, pointsINLEN, Len(subkeyTREE) - pointsINLEN + 1)
+                                subkeyTREE = "Software" & Mid$(subkeyTREE, pointsINLEN + 1, Len(subkeyTREE) - pointsINLEN)
                             End If
                         End If
                         itemOut = LanguageBD(5)
@@ -182,7 +182,7 @@ Partial Public Class Form1
             pointsINLEN = Len("Software\Wow6432Node")
             If LCase(Mid$(subkeyTREE, 1, pointsINLEN)) = LCase("Software\Wow6432Node") Then
                 win64bit = 64
-                subkeyTREE = "Software" & Mid$(subkeyTREE, pointsINLEN, Len(subkeyTREE) - pointsINLEN + 1)
+                subkeyTREE = "Software" & Mid$(subkeyTREE, pointsINLEN + 1, Len(subkeyTREE) - pointsINLEN)
             End If
         End If
 
@@ -273,6 +273,7 @@ Partial Public Class Form1
         If InitFileEX(KeyFileValue) Then
             xIcon = Icon.ExtractAssociatedIcon(KeyFileValue)
             ImageList5ForSrartUp.Images.Add(xIcon.ToBitmap)
+            xIcon.Dispose()
 
         Else
 
