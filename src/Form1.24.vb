@@ -261,7 +261,7 @@ Partial Public Class Form1
             End If
             If FlagIsFoundByProductid = 1 Then
                 If Len(FoundedKey) > 0 Then
-                    GetValue = GetRegValue(rkn, FoundedKey, "DisplayName", iReturnErrorSelStorm)
+                    GetValue = GetRegValue(Microsoft.Win32.RegistryHive.LocalMachine, FoundedKey, "DisplayName", iReturnErrorSelStorm)
                     If iReturnErrorSelStorm = 0 Then
                         If GetValue <> "vErrorV64/32_NoName" Then
                             Dim ktotam As String = Trim(GetValue)
@@ -387,6 +387,7 @@ Partial Public Class Form1
                     udmp = Icon.ExtractAssociatedIcon(Sicon)
                     ImageList5IconFile.Images.Add(udmp.ToBitmap)
                     ImageList5IconFile2.Images.Add(udmp.ToBitmap)
+                    udmp.Dispose()
                 Else
                     SetDefUnistIcon = 1
                 End If
