@@ -52,6 +52,7 @@ labelimg666f4353:
                 DiskCleanScannStatus = 0
                 StopFingFileAndFolder()
                 Button39.Text = LanguageBD(147)
+                AllSizeF = 0
                 ToolStripLabel2.Text = LanguageBD(164) & " 0 | " & GetSize(AllSizeF)
                 ProgressBar6.Visible = False
                 ProgressBar6.Value = 0
@@ -100,6 +101,7 @@ label83239969203939C:
         ' are checked.
         ProgressBar6.Maximum = ListView9.CheckedItems.Count + 1
         If ProgressBar6.Maximum > 2 Then ProgressBar6.Visible = True
+        If ProgressBar6.Maximum > 49 Then ProgressBar6.Step = 5
         ' The total starts from every item in the list, checked or not. Each deleted item is
         ' subtracted below, so the total ends as the size of what remains.
         For jvv = (ListView9.Items.Count - 1) To 0 Step -1
@@ -202,10 +204,9 @@ labelimg666f4500bxe:
                 DiskClrAllsize -= Val(ListView9.Items(jvv).Tag)
                 DiskClrAllSelSize -= Val(ListView9.Items(jvv).Tag)
                 ListView9.Items.RemoveAt(jvv)
-                ProgressBar6.Value += 1
                 ProgressBSleep += 1
-                ' With 49 or more checked items, PerformStep runs only on every fifth item to cut
-                ' redraws. Smaller lists step on each item.
+                ' With 49 or more checked items, PerformStep runs only on every fifth item, stepping
+                ' by five, to cut redraws. Smaller lists step on each item.
                 If ProgressBar6.Maximum > 49 Then
                     If ProgressBSleep < 5 Then Else : ProgressBar6.PerformStep() : ProgressBSleep = 0
                 Else
