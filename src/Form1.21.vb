@@ -312,7 +312,7 @@ Partial Public Class Form1
     Public Function ResizedForm() As Boolean
         On Error Resume Next
         ' Layout and redraw are suspended on all six list views, so resizing columns does not
-        ' repaint each one. Every call here has a matching EndUpdate/PerformLayout below, which On
+        ' repaint each one. Every call here has a matching EndUpdate/ResumeLayout below, which On
         ' Error Resume Next still reaches after a failure.
         ListView1.SuspendLayout()
         ListView1.BeginUpdate()
@@ -393,17 +393,17 @@ Partial Public Class Form1
         End Select
 
         ListView1.EndUpdate()
-        ListView1.PerformLayout()
+        ListView1.ResumeLayout()
         ListView3.EndUpdate()
-        ListView3.PerformLayout()
+        ListView3.ResumeLayout()
         ListView4.EndUpdate()
-        ListView4.PerformLayout()
+        ListView4.ResumeLayout()
         ListView5.EndUpdate()
-        ListView5.PerformLayout()
+        ListView5.ResumeLayout()
         ListView7.EndUpdate()
-        ListView7.PerformLayout()
+        ListView7.ResumeLayout()
         ListView9.EndUpdate()
-        ListView9.PerformLayout()
+        ListView9.ResumeLayout()
     End Function
 
     Private Sub ScanButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScanButton.Click

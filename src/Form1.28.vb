@@ -513,7 +513,7 @@ ls3:
                     Next
                 End If
                 ListView1.EndUpdate()
-                ListView1.PerformLayout()
+                ListView1.ResumeLayout()
                 ListNotChangeIfLoad = 1
             End If
         End If
