@@ -390,7 +390,10 @@ Partial Public Class Form1
                         ' because a new item takes the last image, Count - 1, as its index.
                         If InitFileEX(CorectStr(j2(2))) Then
                             n = Drawing.Icon.ExtractAssociatedIcon(CorectStr(j2(2)))
-                            ImageList5ForSrartUp.Images.Add(Tint(n.ToBitmap, Color.DimGray, 0.3F))
+                            Dim nb As Drawing.Bitmap = n.ToBitmap
+                            ImageList5ForSrartUp.Images.Add(Tint(nb, Color.DimGray, 0.3F))
+                            nb.Dispose()
+                            n.Dispose()
                         Else
                             ImageList5ForSrartUp.Images.Add(Tint(ImageList2.Images(0), Color.DimGray, 0.3F))
                         End If
