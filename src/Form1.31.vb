@@ -399,9 +399,9 @@ Partial Public Class Form1
                 ToolStripSeparator5.Visible = True
                 ToolStripLabel6.Visible = True
                 ToolStrip1.Visible = True
-                ' TileSize is set only while ListView5 has a nonzero width. The tile is 28 px
+                ' TileSize is set only while ListView5 is wider than 28 px. The tile is 28 px
                 ' narrower than the list and 33 px high.
-                If Me.ListView5.Width > 0 Then
+                If Me.ListView5.Width > 28 Then
                     Me.ListView5.TileSize = New System.Drawing.Size(Me.ListView5.Width - 28, 33)
                 End If
                 ProgressBar3.Top = (ListView5.Top + ListView5.Height \ 2)
