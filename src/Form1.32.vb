@@ -116,6 +116,7 @@ Partial Public Class Form1
                             vBackUPpath = AppPath() & "Backup"
                             ListView7.SuspendLayout()
                             ListView7.BeginUpdate()
+                            Dim HistBackupErr As Integer = 0
                             ' The backup runs before DeleteHistorySearch, and only when setting 23
                             ' is "1". vBackUPpath must already be set.
                             If SettingAPP(23) = "1" Then
@@ -123,7 +124,9 @@ Partial Public Class Form1
                                 Timer6.Enabled = True
                                 Label27.Text = LanguageBD(244)
                                 Label27.Visible = True
+                                Err.Clear()
                                 CreateBackupHistoryV()
+                                HistBackupErr = Err.Number
                             End If
                             ' The status text switches from the backup message (244) to the delete
                             ' message (243) whether or not a backup ran.
@@ -133,7 +136,11 @@ Partial Public Class Form1
                             Label27.Visible = True
                             ProgressBar5.Step = 1
                             ProgressBar5.Style = ProgressBarStyle.Blocks
-                            DeleteHistorySearch()
+                            If HistBackupErr = 0 Then
+                                DeleteHistorySearch()
+                            Else
+                                MsgBox(Err.Description, MsgBoxStyle.Critical)
+                            End If
                             If ListView7.Items.Count > 0 Then
                                 SetWinStyle(6, True)
                             End If
@@ -157,10 +164,17 @@ Partial Public Class Form1
                     vBackUPpath = AppPath() & "Backup"
                     ' Backup before DeleteSoftwareM, only when setting 24 is "1". The path is set
                     ' just above.
+                    Dim SoftBackupErr As Integer = 0
                     If SettingAPP(24) = "1" Then
+                        Err.Clear()
                         CreateBackupSoftwareM()
+                        SoftBackupErr = Err.Number
                     End If
-                    DeleteSoftwareM()
+                    If SoftBackupErr = 0 Then
+                        DeleteSoftwareM()
+                    Else
+                        MsgBox(Err.Description, MsgBoxStyle.Critical)
+                    End If
                     ProgressBar4.Value = ProgressBar4.Maximum
                     ProgressBar4.PerformStep()
                     ProgressBar4.Visible = False
@@ -176,14 +190,21 @@ Partial Public Class Form1
                     ' The backup path must be set before CreateBackupStartUP. It points at a fixed
                     ' file inside the Backup folder, unlike the history and software tabs.
                     vBackUPpath = AppPath() & "Backup\Cydetra StartUP Manager.Backup"
+                    Dim StartBackupErr As Integer = 0
                     If SettingAPP(27) = "1" Then
+                        Err.Clear()
                         CreateBackupStartUP(0)
+                        StartBackupErr = Err.Number
                     End If
                     ' Cleared before DeleteStartUPS so a value left from an earlier run can't
                     ' reach ReCreateStartUpBackUp.
                     NeedRecreateJ = 0
-                    DeleteStartUPS(0)
-                    ReCreateStartUpBackUp()
+                    If StartBackupErr = 0 Then
+                        DeleteStartUPS(0)
+                        ReCreateStartUpBackUp()
+                    Else
+                        MsgBox(Err.Description, MsgBoxStyle.Critical)
+                    End If
                     ToolStripLabel5.Text = LanguageBD(164) & " " & ListView4.Items.Count
                 End If
             ' The icon comes from ImageList5IconFile2 at the selected item's ImageIndex. That

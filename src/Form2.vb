@@ -58,7 +58,9 @@ Public Class Form2
                 Else
                     vBackUPpath = PathForOneBackF
                 End If
+                Err.Clear()
                 Form1.CreateBackupAutomatic()
+                If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
             Else
                 ProgressBar1.Maximum = SelectRegErrorCount
             End If

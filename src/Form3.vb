@@ -14,7 +14,9 @@ Public Class Form3
         On Error Resume Next
         If SettingAPP(26) = "1" Then
             vBackUPpath = AppPath() & "Backup\Cydetra Uninstall Manager [ID " & Format(Now, "ddMMyyyy") & Format(Now, "Hmmss") & "].Backup"
+            Err.Clear()
             Form1.CreateBackupUninstallM()
+            If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
         End If
         Form1.DeleteUninstallM()
         ' The entry's record is found by its key path, field 9 of the record.

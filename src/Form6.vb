@@ -336,15 +336,17 @@ Public Class Form6
         Label2.Text = LanguageBD(244)
 
         ' The registry backup is skipped when ListView1 is empty. DeleteErrors still runs.
+        Err.Clear()
         If Form1.ListView1.Items.Count > 0 Then
             Form1.CreateBackupAutomatic()
         End If
+        Dim RegBackupErr As Integer = Err.Number
 
         NeedRescanReg = 0
         templbl = LanguageBD(243)
         Timer3.Enabled = True
         Label2.Text = LanguageBD(243)
-        Form1.DeleteErrors()
+        If RegBackupErr = 0 Then Form1.DeleteErrors() Else MsgBox(Err.Description, MsgBoxStyle.Critical)
 
         templbl = LanguageBD(243)
         Timer3.Enabled = True
@@ -361,16 +363,19 @@ Public Class Form6
             ' History backups go to the Backup folder itself, not to the per-dialog registry
             ' backup file.
             vBackUPpath = AppPath() & "Backup"
+            Dim HistBackupErr As Integer = 0
             If SettingAPP(23) = "1" Then
                 templbl = LanguageBD(244)
                 Timer3.Enabled = True
                 Label2.Text = LanguageBD(244)
+                Err.Clear()
                 Form1.CreateBackupHistoryV()
+                HistBackupErr = Err.Number
             End If
             templbl = LanguageBD(243)
             Timer3.Enabled = True
             Label2.Text = LanguageBD(243)
-            Form1.DeleteHistorySearch()
+            If HistBackupErr = 0 Then Form1.DeleteHistorySearch() Else MsgBox(Err.Description, MsgBoxStyle.Critical)
 
             Form1.ProgressBar5.Value = Form1.ProgressBar5.Maximum
             Form1.ProgressBar5.PerformStep()
@@ -490,11 +495,13 @@ Public Class Form6
         templbl = LanguageBD(244)
         Timer3.Enabled = True
         Label2.Text = LanguageBD(244)
+        Err.Clear()
         Form1.CreateBackupAutomatic()
+        Dim RegBackupErr As Integer = Err.Number
         templbl = LanguageBD(243)
         Timer3.Enabled = True
         Label2.Text = LanguageBD(243)
-        Form1.DeleteErrors()
+        If RegBackupErr = 0 Then Form1.DeleteErrors() Else MsgBox(Err.Description, MsgBoxStyle.Critical)
         Timer3.Enabled = False
         Label2.Text = LanguageBD(242)
         ProgressBar7.Value = ProgressBar7.Maximum
@@ -545,6 +552,7 @@ Public Class Form6
         ProgressBar2.Value = 0
 
         vBackUPpath = AppPath() & "Backup"
+        Dim HistBackupErr As Integer = 0
         templbl = LanguageBD(243)
         Timer3.Enabled = True
         Label2.Text = LanguageBD(243)
@@ -555,13 +563,15 @@ Public Class Form6
             ' DoEvents lets Label2 and Timer3 repaint before the history backup and delete run on
             ' the UI thread.
             Application.DoEvents()
+            Err.Clear()
             Form1.CreateBackupHistoryV()
+            HistBackupErr = Err.Number
         End If
         templbl = LanguageBD(243)
         Timer3.Enabled = True
         Label2.Text = LanguageBD(243)
         Application.DoEvents()
-        Form1.DeleteHistorySearch()
+        If HistBackupErr = 0 Then Form1.DeleteHistorySearch() Else MsgBox(Err.Description, MsgBoxStyle.Critical)
 
         Form1.ProgressBar5.Value = Form1.ProgressBar5.Maximum
         Form1.ProgressBar5.PerformStep()

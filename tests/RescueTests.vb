@@ -48,6 +48,42 @@ Public Class RescueTests
     End Sub
 
     ''' <summary>
+    ''' When the start-up backup can't be written (a folder holds its file name), the toolbar Delete
+    ''' keeps the checked Run value and shows the error.
+    ''' </summary>
+    <Fact>
+    Public Sub KeepsARunValueWhoseBackupCannotBeWritten()
+        Registry.CurrentUser.CreateSubKey(Run).SetValue("WinAppTestsRescue", "/opt/wat/rescue.bin -q", RegistryValueKind.String)
+        Dim backup As String = AppPath() & "Backup\Cydetra StartUP Manager.Backup"
+        If File.Exists(backup) Then File.Move(backup, backup & ".aside")
+        Directory.CreateDirectory(backup)
+        Dim backupSetting As String = Nothing
+        Try
+            App.Run(Sub()
+                        backupSetting = SettingAPP(27)
+                        SettingAPP(27) = "1"
+                        App.Form1.TabControl1.SelectedIndex = 4
+                        App.Form1.StartUPRunKeys()
+                        For Each item As ListViewItem In App.Form1.ListView4.Items
+                            item.Checked = (item.Text = "WinAppTestsRescue")
+                        Next
+                        App.Form1.BeginInvoke(New Action(AddressOf App.Form1.ToolStripButton1.PerformClick))
+                    End Sub)
+            Assert.True(App.WaitFor(Function()
+                                        Dim message As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                        If message IsNot Nothing Then message.Close()
+                                        Return message IsNot Nothing
+                                    End Function))
+            Assert.Equal("/opt/wat/rescue.bin -q", Registry.CurrentUser.OpenSubKey(Run).GetValue("WinAppTestsRescue"))
+        Finally
+            App.Run(Sub() SettingAPP(27) = backupSetting)
+            Directory.Delete(backup)
+            If File.Exists(backup & ".aside") Then File.Move(backup & ".aside", backup)
+            Registry.CurrentUser.CreateSubKey(Run).DeleteValue("WinAppTestsRescue", False)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Restores, from the Rescue Center, the newest backup of a category (ComboBox1 index) that
     ''' was not among the files before.
     ''' </summary>
