@@ -145,15 +145,17 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DisableToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisableToolStripMenuItem.Click
-        ' Each failing line is skipped and the following lines still run, so the item is restyled
-        ' whether or not the earlier calls succeeded.
+        ' Each failing line is skipped and the following lines still run, except that a failed
+        ' backup ends the handler before anything is deleted.
         On Error Resume Next
         Dim TmpLine As String
 
         If ListView4.SelectedItems.Count = 1 Then
             vBackUPpath = AppPath() + "Backup\Cydetra StartUP Manager.Backup"
             ' The backup is taken before DeleteStartUPS runs.
+            Err.Clear()
             CreateBackupStartUP(1)
+            If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
             DeleteStartUPS(1)
             ' This tag is what later makes the context menu offer Enable and lets
             ' EnableToolStripMenuItem_Click write the entry back.
@@ -251,15 +253,17 @@ Partial Public Class Form1
             ' Registry targets are stored as paths starting with HKEY_, which never contain ":\",
             ' so only folder locations (a startup folder or the parent folder of a file location)
             ' go to CreateLink. When no Case matched, tmpCom stays empty and nothing is written.
+            Err.Clear()
             If InStr(tmpCom, ":\") Then
                 CreateLink(tmpCom, ListView4.SelectedItems(0).Text + ".lnk", _
                            ListView4.SelectedItems(0).SubItems(1).Text, "", 1)
             Else
                 ' The value is written under tmpCom2, the subkey relative to RegHive. tmpCom only
                 ' decides which branch runs.
-                If tmpCom <> "" Then SetRegValue(RegHive, tmpCom2, _
-                                                 ListView4.SelectedItems(0).Text, ListView4.SelectedItems(0).SubItems(1).Text, RegistryValueKind.String)
+                If tmpCom <> "" AndAlso Not SetRegValue(RegHive, tmpCom2, _
+                                                 ListView4.SelectedItems(0).Text, ListView4.SelectedItems(0).SubItems(1).Text, RegistryValueKind.String) Then Exit Sub
             End If
+            If Err.Number <> 0 Then Exit Sub
             ' An empty tag marks the entry as enabled again. Colour and icon go back to the
             ' untinted state.
             ListView4.Items(ListView4.SelectedItems(0).Index).SubItems(1).Tag = ""
