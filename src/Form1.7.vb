@@ -496,8 +496,12 @@ Partial Public Class Form1
                             If Mid(CorectStr(ErrMsg), 2, 2) = ":\" Then
                                 If InitFileEX2(CorectStr(ErrMsg)) = False Then
                                     If InitOthersRegObect("HKEY_CLASSES_ROOT", SKey + "\ToolboxBitmap32", False, 1) = False Then
-                                        ListViewName = ListView1
-                                        AddItem(GetShotAXkey(SKey, 2), ErrMsg, RootKey + "\" + SKey + "\ToolboxBitmap32", LanguageBD(44), 10)
+                                        If CheckWithExtension(ErrMsg) = False Then
+                                            ListViewName = ListView1
+                                            AddItem(GetShotAXkey(SKey, 2), ErrMsg, RootKey + "\" + SKey + "\ToolboxBitmap32", LanguageBD(44), 10)
+                                        Else
+                                            ScanEXtentedErrs = 1
+                                        End If
                                     Else
                                         ScanEXtentedErrs = 1
                                     End If
