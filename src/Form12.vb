@@ -1060,6 +1060,9 @@ Public Class Form12
                 ' separately.
                 If CheckBox2.Checked Then           'HKEY_LOCAL_MACHINE
                     SaveHKLM = 1
+                    SaveSoftware = 0
+                    SaveClasses = 0
+                    SaveSystem = 0
                     ListView2.Items.Add("HKEY_LOCAL_MACHINE", 2)
                     ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(1).Text = ""
                     ListView2.Items(ListView2.Items.Count - 1).Name = "HKLM"
