@@ -543,7 +543,7 @@ Partial Public Class Form14
                     Select Case State
                         Case False
                             SetWindowTheme(ListView10.Handle, "", vbNullString)
-                            resTmp = ListLVDefStyle14.Item(9)
+                            resTmp = ListLVDefStyle14.Item(1)
                         Case True
                             If ListView10.Items.Count > 0 Then
                                 SetWindowTheme(ListView10.Handle, "explorer", vbNullString)
