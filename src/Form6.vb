@@ -26,6 +26,10 @@ Public Class Form6
         Label2.Text = LanguageBD(241)
         NowIsScanProcess = False
         OneClickAutoDelete()
+        CurAutoOperation = 3
+        LinkLabel43.LinkBehavior = LinkBehavior.HoverUnderline
+        LinkLabel2.LinkBehavior = LinkBehavior.HoverUnderline
+        LinkLabel1.LinkBehavior = LinkBehavior.HoverUnderline
     End Sub
 
     Private Sub Form6_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
