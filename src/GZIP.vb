@@ -41,7 +41,12 @@ Module GZIP
             intSizeOrigBuffer = BitConverter.ToInt32(intSizeOrig, 0)
             ms.Position = 0
             ReDim output(intSizeOrigBuffer - 1)
-            zip.Read(output, 0, intSizeOrigBuffer)
+            Dim intRead As Integer = 0
+            Do While intRead < intSizeOrigBuffer
+                Dim intCount As Integer = zip.Read(output, intRead, intSizeOrigBuffer - intRead)
+                If intCount = 0 Then Exit Do
+                intRead += intCount
+            Loop
 
             zip.Dispose()
             ms.Dispose()
@@ -61,6 +66,7 @@ Module GZIP
             ByteSource = File.ReadAllBytes(InputFile)
             ByteCompressed = CompressByte(ByteSource)
             File.WriteAllBytes(OutFile, ByteCompressed)
+            Return True
         Catch ex As Exception
 
         End Try
@@ -75,6 +81,7 @@ Module GZIP
             ' written.
             ByteSource = DecompressByte(File.ReadAllBytes(InputFile))
             File.WriteAllBytes(OutFile, ByteSource)
+            Return True
         Catch ex As Exception
 
         End Try
