@@ -30,6 +30,8 @@ Module IEmod
 
     Public Const URLCACHE_FIND_DEFAULT_FILTER As Integer = NORMAL_CACHE_ENTRY Or COOKIE_CACHE_ENTRY Or URLHISTORY_CACHE_ENTRY Or TRACK_OFFLINE_CACHE_ENTRY Or TRACK_ONLINE_CACHE_ENTRY Or STICKY_CACHE_ENTRY
 
+    Private Declare Function FindCloseUrlCache Lib "wininet.dll" (ByVal hEnumHandle As IntPtr) As Boolean
+
     ''' <summary>
     ''' Deletes every cache entry whose source URL equals xurl exactly. Enumeration continues after
     ''' a match, so all matching entries are removed.
@@ -81,6 +83,7 @@ Module IEmod
                         RetVal = FindNextUrlCacheEntry(res, ptr, lpdwCacheEntryInfoBuffer)
                     End If
                 Loop
+                FindCloseUrlCache(res)
             End If
             Marshal.FreeHGlobal(ptr)
         End If
@@ -153,6 +156,7 @@ Module IEmod
                         RetVal = FindNextUrlCacheEntry(res, ptr, lpdwCacheEntryInfoBuffer)
                     End If
                 Loop While RetVal
+                FindCloseUrlCache(res)
             End If
             Marshal.FreeHGlobal(ptr)
             Return 1
