@@ -213,6 +213,7 @@ errhandler:
         If vR0 Is Nothing Then
         Else
             vR0.DeleteValue(ValueName)
+            vR0.Close()
         End If
         DelRegValue = True
     End Function
@@ -299,6 +300,8 @@ errhandler:
 
         Catch ex As Exception
             SetRegValue = False
+        Finally
+            If Not vR0 Is Nothing Then vR0.Close()
         End Try
     End Function
 
@@ -336,6 +339,8 @@ errhandler:
 
         Catch ex As Exception
             CreaRegKeys = False
+        Finally
+            If Not vR0 Is Nothing Then vR0.Close()
         End Try
     End Function
 
@@ -391,6 +396,7 @@ errhandler:
         vR0 = vR1.OpenSubKey(strtmp, True)
         If vR0 Is Nothing Then
         Else
+            vR0.Close()
             If Recurse Then
                 vR1.DeleteSubKeyTree(strtmp)
             Else
@@ -588,7 +594,7 @@ errhandler:
         Catch ex As Exception
             ErrInfo = Err.Number
         Finally
-
+            If Not vR0 Is Nothing Then vR0.Close()
         End Try
 
         GetRegValueType = output
@@ -1488,7 +1494,7 @@ errDecode:
                     ' The value kind name comes from GetRegValueType; a failed lookup, such as a
                     ' missing value, falls back to "String".
                     valType = GetRegValueType(regHive, strtmp, ValueName, errInfo)
-                    If errInfo = 0 Then
+                    If errInfo = 0 And valType <> "" Then
                         valType = valType
                     Else
                         valType = "String"
@@ -1660,7 +1666,7 @@ errDecode:
         Dim endPos As Long = strTmp.LastIndexOf("}")
         If startPos > 0 Then
             If endPos > startPos Then
-                CorectIstallerMSI = Mid(strTmp, startPos, endPos - startPos)
+                CorectIstallerMSI = Mid(strTmp, startPos + 1, endPos - startPos + 1)
             End If
         Else
             CorectIstallerMSI = Str
@@ -2078,6 +2084,7 @@ err_handler:
                         bmp = System.Drawing.Icon.ExtractAssociatedIcon(tempPath)
 
                         Form1.ImageList5ForSrartUp.Images.Add(bmp.ToBitmap())
+                        bmp.Dispose()
                     Else
                         Form1.ImageList5ForSrartUp.Images.Add(Form1.ImageList2.Images(0))
                     End If
@@ -2363,6 +2370,7 @@ err_handler:
                 currentPosInA += 1
                 If currentPosInA = byteArrayA.Length Then Exit For
             Else
+                currentPosInB -= currentPosInA
                 currentPosInA = 0
                 outLoc = -1
             End If
@@ -2383,9 +2391,9 @@ err_handler:
                 valueMatchingLength += 1
             Next
             If valueMatchingLength = value.Length Then Return offsetIndex
-            ' valueMatchingLength is at least 1 here, because list(offsetIndex) equals value(0),
-            ' so the search always moves forward.
-            offsetIndex = Array.IndexOf(list, value(0), offsetIndex + valueMatchingLength)
+            ' The next search starts one byte after offsetIndex, so the search always moves
+            ' forward.
+            offsetIndex = Array.IndexOf(list, value(0), offsetIndex + 1)
         Loop Until False
     End Function
 
