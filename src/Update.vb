@@ -154,6 +154,7 @@ End Try
 End Function
 Public Function StartCheckUpdate() As Boolean
 On Error Resume Next
+    If Not IsNothing(T77) Then Exit Function
     curstateWindows = 0
     NeedReplaceApp = 0
     items.Clear()
@@ -177,15 +178,13 @@ End Sub
 
 Sub CheckUPD()
 Dim LastVerTrim As String=""
-Dim CurVerTrim As String=""
 Dim FileList As String= ""
 On Error Resume Next
 CurVerOriginal = Application.ProductVersion
 LastVerOriginal = GetLastVer()
-CurVerTrim = CurVerOriginal.Replace(".", "")
 LastVerTrim = LastVerOriginal.Replace(".", "")
 If Len(Trim(LastVerTrim)) > 1 Then
-   If CInt(LastVerTrim) > CInt(CurVerTrim) Then
+   If New Version(Trim(LastVerOriginal)).CompareTo(New Version(Trim(CurVerOriginal))) > 0 Then
       NeedUPD = 1
       FileList = GetNewFile()
       WNew = GetWathNews()

@@ -82,6 +82,21 @@ Public Class UpdateTests
     End Sub
 
     ''' <summary>
+    ''' A server version that is older than the program's 5.1.4.0 but has a part with more digits
+    ''' (5.0.10.0) is no update.
+    ''' </summary>
+    <Fact>
+    Public Sub CheckTakesNoOlderVersionForAnUpdate()
+        Using Serve(New Dictionary(Of String, Byte()) From {{"LastVer.txt", Utf16("5.0.10.0")}, {"LastVerNews.txt", Utf16("news")}, {"LastVerFile.txt", Utf16("UpdTest.txt|1 Kb|00")}})
+            App.Run(Sub() StartCheckUpdate())
+            Dim check As FieldInfo = GetType(Form1).Assembly.GetType("WindowsApplication1.Update").GetField("T77", BindingFlags.NonPublic Or BindingFlags.Static)
+            Assert.True(App.WaitFor(Function() check.GetValue(Nothing) Is Nothing))
+            Assert.Equal("5.0.10.0", LastVerOriginal)
+            Assert.Equal(0, NeedUPD)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' An update carrying the program's own file, as the program's own process runs it (the helper is
     ''' started under the program's file name): the new file stands under the program's name and the
     ''' running one is kept as .exe.old.
