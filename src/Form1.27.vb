@@ -9,7 +9,7 @@ Partial Public Class Form1
     Private Sub VMRegHistoryFind_SearchFound(ByVal sRootKey As String, ByVal sKey As String, ByVal sValueName As String, ByVal sValue As Object, ByVal lFound As VReg.FOUND_WHERE, ByVal vType As String) Handles VMRegHistoryFind.SearchFound
         On Error Resume Next
         ' Results whose value name and value are both "*" are not listed.
-        If sValueName = "*" And sValue = "*" Then GoTo labelimg666f4353
+        If sValueName = "*" And sValue = "*" Then GoTo SkipKeyNameHit
         TempNode = New ListViewItem(CurrentHistoryC, 14)
         TempNode.SubItems.Add(1).Text = sValueName
         TempNode.SubItems.Add(2).Text = sValue
@@ -30,7 +30,7 @@ Partial Public Class Form1
             ToolStripLabel3.Text = LanguageBD(164) & " " & Iccv & " | " & LanguageBD(162) & " " & Iccv
             vcountUPD = 0
         End If
-labelimg666f4353:
+SkipKeyNameHit:
     End Sub
     Private Sub Button39_Click(sender As System.Object, e As System.EventArgs) Handles Button39.Click
         On Error Resume Next
@@ -85,7 +85,7 @@ label83239969203939C:
     Public Sub ClearDiskJ()
         On Error Resume Next
         DiskClrAllsize = 0
-        If ListView9.CheckedItems.Count <= 0 Then GoTo label83239A74120389A
+        If ListView9.CheckedItems.Count <= 0 Then GoTo EndClear
         templbl3 = LanguageBD(243)
         Timer5.Enabled = True
         Label26.Text = LanguageBD(243)
@@ -128,7 +128,7 @@ label83239969203939C:
                 ' the file system and jump straight to the bookkeeping.
                 If ListView9.Items(jvv).SubItems(1).Tag = "IE" Then
                     delurlcache(ListView9.Items(jvv).SubItems(1).Text)
-                    GoTo labelimg666f4500bxe
+                    GoTo UpdateTotals
                 End If
                 If UItemp1 = 0 Then
                     ' Each entry is tried both as a file and as a directory. The call that does
@@ -200,7 +200,7 @@ label83239969203939C:
                 End If
 ' This bookkeeping runs for every checked item reached, whether or not the deletion calls above
 ' raised an error.
-labelimg666f4500bxe:
+UpdateTotals:
                 DiskClrAllsize -= Val(ListView9.Items(jvv).Tag)
                 DiskClrAllSelSize -= Val(ListView9.Items(jvv).Tag)
                 ListView9.Items.RemoveAt(jvv)
@@ -223,11 +223,11 @@ labelimg666f4500bxe:
         ProgressBar6.Visible = False
         Timer5.Enabled = False
         Label26.Visible = False
-label83239A74120389A:
+EndClear:
     End Sub
     Private Sub ListView1_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseUp
-        If ListView1.SelectedItems.Count <> 1 Then GoTo label8323384543892AD
-        If e.Button <> MouseButtons.Right Then GoTo label8323384543892AD
+        If ListView1.SelectedItems.Count <> 1 Then GoTo NoMenu
+        If e.Button <> MouseButtons.Right Then GoTo NoMenu
         ' Each ignore option is hidden when the column it would add is blank. The menu opens only
         ' on a right-click with exactly one item selected.
         If Trim(ListView1.SelectedItems(0).SubItems(2).Text) = "" Then
@@ -246,7 +246,7 @@ label83239A74120389A:
             ToolStripMenuItem3.Visible = True
         End If
         ContextMenuStrip1.Show(ListView1, New Point(e.X, e.Y))
-label8323384543892AD:
+NoMenu:
     End Sub
     Private Sub ListView1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ListView1.SelectedIndexChanged
     End Sub
@@ -269,7 +269,7 @@ label8323384543892AD:
     End Sub
     Private Sub TabControl1_Click(sender As Object, e As System.EventArgs) Handles TabControl1.Click
         ' Tab clicks are ignored until CydetraProgLoadComplete reaches 7.
-        If CydetraProgLoadComplete <> 7 Then GoTo labelimg666f4YT47649
+        If CydetraProgLoadComplete <> 7 Then GoTo NotLoaded
         PreTabView = CurrentTabView
         ' This value is overwritten by every case below except those for indexes 0 to 6 that do
         ' not match.
@@ -380,7 +380,7 @@ label8323384543892AD:
         End Select
         ' The toolbar shows the buttons of the page now open.
         SetCTRL(TabControl1.SelectedIndex)
-labelimg666f4YT47649:
+NotLoaded:
     End Sub
     Private Sub LinkLabel6_Click(sender As System.Object, e As System.EventArgs) Handles LinkLabel6.Click
         On Error Resume Next
