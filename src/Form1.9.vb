@@ -11,12 +11,12 @@ Partial Public Class Form1
 
         ' Results go into fixed slots 0, 2, 3, 4, 6 and 8, one below each list view's number.
         ' Slots 1, 5 and 7 are not filled here.
-        ListLVDefStyle(0) = SendMessage(ListView1.Handle, 4151, 0, 0) 'lv1
-        ListLVDefStyle(2) = SendMessage(ListView3.Handle, 4151, 0, 0) 'lv3
-        ListLVDefStyle(3) = SendMessage(ListView4.Handle, 4151, 0, 0) 'lv4
-        ListLVDefStyle(4) = SendMessage(ListView5.Handle, 4151, 0, 0) 'lv5
-        ListLVDefStyle(6) = SendMessage(ListView7.Handle, 4151, 0, 0) 'lv7
-        ListLVDefStyle(8) = SendMessage(ListView9.Handle, 4151, 0, 0) 'lv9
+        ListLVDefStyle(0) = SendMessage(ListView1.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0) 'lv1
+        ListLVDefStyle(2) = SendMessage(ListView3.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0) 'lv3
+        ListLVDefStyle(3) = SendMessage(ListView4.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0) 'lv4
+        ListLVDefStyle(4) = SendMessage(ListView5.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0) 'lv5
+        ListLVDefStyle(6) = SendMessage(ListView7.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0) 'lv7
+        ListLVDefStyle(8) = SendMessage(ListView9.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0) 'lv9
         REparentLV()
 
         ' This renderer applies to every tool strip that uses the manager render mode, not only

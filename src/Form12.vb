@@ -142,18 +142,18 @@ Public Class Form12
         ' are kept.
         If Not Convert.ToInt32(Val(GetOSv())) < 6 Then
             SetWindowTheme(ListView1.Handle, "explorer", Nothing)
-            Dim tStyle As Integer = SendMessage(ListView1.Handle, &H1000 + 55, CType(Nothing, IntPtr), CType(Nothing, IntPtr))
-            tStyle = tStyle Or &H20 Or &H10000
-            SendMessage(ListView1.Handle, &H1000 + 54, CType(Nothing, IntPtr), New IntPtr(tStyle))
+            Dim tStyle As Integer = SendMessage(ListView1.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, CType(Nothing, IntPtr), CType(Nothing, IntPtr))
+            tStyle = tStyle Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
+            SendMessage(ListView1.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, CType(Nothing, IntPtr), New IntPtr(tStyle))
         End If
 
         Panel2.Visible = True               ' REditible
         Panel2.Visible = False
         If Not Convert.ToInt32(Val(GetOSv())) < 6 Then
             SetWindowTheme(ListView2.Handle, "explorer", Nothing)
-            Dim tStyle As Integer = SendMessage(ListView2.Handle, &H1000 + 55, CType(Nothing, IntPtr), CType(Nothing, IntPtr))
-            tStyle = tStyle Or &H20 Or &H10000
-            SendMessage(ListView2.Handle, &H1000 + 54, CType(Nothing, IntPtr), New IntPtr(tStyle))
+            Dim tStyle As Integer = SendMessage(ListView2.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, CType(Nothing, IntPtr), CType(Nothing, IntPtr))
+            tStyle = tStyle Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
+            SendMessage(ListView2.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, CType(Nothing, IntPtr), New IntPtr(tStyle))
         End If
         ' Centres the box under Button41, shifted 8 px left. Left 341, width 160 and box width 111
         ' give 341 + 80 - 55 - 8 = 358.

@@ -133,11 +133,11 @@ Public Class Form13
 
             SetWindowTheme(Me.ListView1.Handle, "explorer", Nothing)
             'LVM_GETEXTENDEDLISTVIEWSTYLE
-            Dim lvStyle As Integer = CType(SendMessage(Me.ListView1.Handle, &H1037, CType(0, IntPtr), CType(0, IntPtr)), Integer)
+            Dim lvStyle As Integer = CType(SendMessage(Me.ListView1.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, CType(0, IntPtr), CType(0, IntPtr)), Integer)
             'LVS_EX_FULLROWSELECT, LVS_EX_DOUBLEBUFFER
-            lvStyle = lvStyle Or &H20 Or &H10000
+            lvStyle = lvStyle Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
             'LVM_SETEXTENDEDLISTVIEWSTYLE
-            SendMessage(Me.ListView1.Handle, &H1036, CType(0, IntPtr), CType(lvStyle, IntPtr))
+            SendMessage(Me.ListView1.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, CType(0, IntPtr), CType(lvStyle, IntPtr))
         End If
 
     End Sub

@@ -533,12 +533,12 @@ Partial Public Class Form14
                                 SetWindowTheme(ListView1.Handle, "explorer", vbNullString)
                                 ' &H20 adds full-row select and &H10000 adds double buffering on
                                 ' top of the list's stored default extended style.
-                                resTmp = ListLVDefStyle14.Item(0) Or &H20 Or &H10000
+                                resTmp = ListLVDefStyle14.Item(0) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                             End If
                     End Select
                     ' The message is sent for both states, so turning the look off puts back the
                     ' stored default from ListLVDefStyle14.
-                    SendMessage(ListView1.Handle, &H1036, IntPtr.Zero, resTmp)
+                    SendMessage(ListView1.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, IntPtr.Zero, resTmp)
                 Case 1
                     Select Case State
                         Case False
@@ -547,10 +547,10 @@ Partial Public Class Form14
                         Case True
                             If ListView10.Items.Count > 0 Then
                                 SetWindowTheme(ListView10.Handle, "explorer", vbNullString)
-                                resTmp = ListLVDefStyle14.Item(1) Or &H20 Or &H10000
+                                resTmp = ListLVDefStyle14.Item(1) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                             End If
                     End Select
-                    SendMessage(ListView10.Handle, &H1036, IntPtr.Zero, resTmp)
+                    SendMessage(ListView10.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, IntPtr.Zero, resTmp)
                 Case 8
                     Select Case State
                         Case False
@@ -559,10 +559,10 @@ Partial Public Class Form14
                         Case True
                             If ListView8.Items.Count > 0 Then
                                 SetWindowTheme(ListView8.Handle, "explorer", vbNullString)
-                                resTmp = ListLVDefStyle14.Item(8) Or &H20 Or &H10000
+                                resTmp = ListLVDefStyle14.Item(8) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                             End If
                     End Select
-                    SendMessage(ListView8.Handle, &H1036, IntPtr.Zero, resTmp)
+                    SendMessage(ListView8.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, IntPtr.Zero, resTmp)
                 Case 10
                     Select Case State
                         Case False

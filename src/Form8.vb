@@ -71,7 +71,7 @@ Public Class Form8
                 SetWindowTheme(Form1.ListView7.Handle, "explorer", Nothing)
                 ' The current style is read first so OR keeps the bits already set.
                 Dim dwStyle As Integer = CInt(SendMessage(Form1.ListView7.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0))
-                dwStyle = dwStyle Or &H20 Or &H10000
+                dwStyle = dwStyle Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                 SendMessage(Form1.ListView7.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, 0, dwStyle)
             End If
         End If
@@ -80,7 +80,7 @@ Public Class Form8
             If Convert.ToInt32(Val(GetOSv)) >= 6 Then 'Если ОС начиная с висты
                 SetWindowTheme(Form1.ListView1.Handle, "explorer", Nothing)
                 Dim dwStyle As Integer = CInt(SendMessage(Form1.ListView1.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0))
-                dwStyle = dwStyle Or &H20 Or &H10000
+                dwStyle = dwStyle Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                 SendMessage(Form1.ListView1.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, 0, dwStyle)
             End If
         End If
@@ -90,7 +90,7 @@ Public Class Form8
             If Convert.ToInt32(Val(GetOSv)) >= 6 Then 'Если ОС начиная с висты
                 SetWindowTheme(Form1.ListView9.Handle, "explorer", Nothing)
                 Dim dwStyle As Integer = CInt(SendMessage(Form1.ListView9.Handle, LVM_GETEXTENDEDLISTVIEWSTYLE, 0, 0))
-                dwStyle = dwStyle Or &H20 Or &H10000
+                dwStyle = dwStyle Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                 SendMessage(Form1.ListView9.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, 0, dwStyle)
             End If
         End If

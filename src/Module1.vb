@@ -2435,10 +2435,10 @@ err_handler:
                     Case True
                         If Form1.ListView1.Items.Count > 0 Then
                             Module2API.SetWindowTheme(Form1.ListView1.Handle, "explorer", Nothing)
-                            ListS = ListLVDefStyle(0) Or 32 Or 65536
+                            ListS = ListLVDefStyle(0) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                         End If
                 End Select
-                Module2API.SendMessage(Form1.ListView1.Handle, 4150, New IntPtr(0), New IntPtr(ListS))
+                Module2API.SendMessage(Form1.ListView1.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, New IntPtr(0), New IntPtr(ListS))
             Case 2
                 Select Case State
                     Case False
@@ -2447,10 +2447,10 @@ err_handler:
                     Case True
                         If Form1.ListView3.Items.Count > 0 Then
                             Module2API.SetWindowTheme(Form1.ListView3.Handle, "explorer", Nothing)
-                            ListS = ListLVDefStyle(2) Or 32 Or 65536
+                            ListS = ListLVDefStyle(2) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                         End If
                 End Select
-                Module2API.SendMessage(Form1.ListView3.Handle, 4150, New IntPtr(0), New IntPtr(ListS))
+                Module2API.SendMessage(Form1.ListView3.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, New IntPtr(0), New IntPtr(ListS))
             Case 3
                 Select Case State
                     Case False
@@ -2459,11 +2459,11 @@ err_handler:
                     Case True
                         If Form1.ListView4.Items.Count > 0 Then
                             Module2API.SetWindowTheme(Form1.ListView4.Handle, "explorer", Nothing)
-                            ListS = ListLVDefStyle(3) Or 32 Or 65536
+                            ListS = ListLVDefStyle(3) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                         End If
 
                 End Select
-                Module2API.SendMessage(Form1.ListView4.Handle, 4150, New IntPtr(0), New IntPtr(ListS))
+                Module2API.SendMessage(Form1.ListView4.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, New IntPtr(0), New IntPtr(ListS))
             Case 4
                 Select Case State
                     Case False
@@ -2472,10 +2472,10 @@ err_handler:
                     Case True
                         If Form1.ListView5.Items.Count > 0 Then
                             Module2API.SetWindowTheme(Form1.ListView5.Handle, "explorer", Nothing)
-                            ListS = ListLVDefStyle(4) Or 32 Or 65536
+                            ListS = ListLVDefStyle(4) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                         End If
                 End Select
-                Module2API.SendMessage(Form1.ListView5.Handle, 4150, New IntPtr(0), New IntPtr(ListS))
+                Module2API.SendMessage(Form1.ListView5.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, New IntPtr(0), New IntPtr(ListS))
             Case 6
                 Select Case State
                     Case False
@@ -2484,10 +2484,10 @@ err_handler:
                     Case True
                         If Form1.ListView7.Items.Count > 0 Then
                             Module2API.SetWindowTheme(Form1.ListView7.Handle, "explorer", Nothing)
-                            ListS = ListLVDefStyle(6) Or 32 Or 65536
+                            ListS = ListLVDefStyle(6) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                         End If
                 End Select
-                Module2API.SendMessage(Form1.ListView7.Handle, 4150, New IntPtr(0), New IntPtr(ListS))
+                Module2API.SendMessage(Form1.ListView7.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, New IntPtr(0), New IntPtr(ListS))
 
             Case 7
 
@@ -2499,10 +2499,10 @@ err_handler:
                     Case True
                         If Form1.ListView9.Items.Count > 0 Then
                             Module2API.SetWindowTheme(Form1.ListView9.Handle, "explorer", Nothing)
-                            ListS = ListLVDefStyle(8) Or 32 Or 65536
+                            ListS = ListLVDefStyle(8) Or LVS_EX_FULLROWSELECT Or LVS_EX_DOUBLEBUFFER
                         End If
                 End Select
-                Module2API.SendMessage(Form1.ListView9.Handle, 4150, New IntPtr(0), New IntPtr(ListS))
+                Module2API.SendMessage(Form1.ListView9.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, New IntPtr(0), New IntPtr(ListS))
             Case 9
 
         End Select
