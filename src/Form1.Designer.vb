@@ -19,7 +19,7 @@ Partial Class Form1
     End Sub
 
     ''' <summary>
-    ''' Builds the main window. TabControl1 is not created here: Sub New (Form1.30.vb) creates it
+    ''' Builds the main window. TabControl1 is not created here: Sub New (Form1.ConstructorTimersAndPaint.vb) creates it
     ''' before this call. The texts are the English captions; SetLanguage replaces every text whose
     ''' control carries a LanguageBD index in its Tag. The buttons, boxes and pictures that
     ''' Form1_Load hosts in ToolStrip1 (ScanButton, Button39, Button40, Button31, Button25,
