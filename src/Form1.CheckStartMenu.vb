@@ -20,8 +20,8 @@ Partial Public Class Form1
             ' "Games".
             SearchKeys = Strings.Right(SKey, lSKey - 1)
             ' The entry is listed as obsolete only when this folder is missing from the user's
-            ' Start Menu, the user's Programs folder and the shared Start Menu.
-            If Not InitFileEX2(DecodeEnvironmentPath(Environment.GetFolderPath(Environment.SpecialFolder.StartMenu) & "\" & SearchKeys)) And Not InitFileEX2(DecodeEnvironmentPath(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\" & SearchKeys)) And Not InitFileEX2(DecodeEnvironmentPath(commonstartmenuPath & "\" & SearchKeys)) Then
+            ' Start Menu, the user's Programs folder and the shared Programs folder.
+            If Not InitFileEX2(DecodeEnvironmentPath(Environment.GetFolderPath(Environment.SpecialFolder.StartMenu) & "\" & SearchKeys)) And Not InitFileEX2(DecodeEnvironmentPath(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\" & SearchKeys)) And Not InitFileEX2(DecodeEnvironmentPath(commonProgramsPath & "\" & SearchKeys)) Then
                 ListViewName = ListView1
                 AddItem("", SearchKeys, "" & RootKey & "\" & SKey, LanguageBD(4), 17)
             End If

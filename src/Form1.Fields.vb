@@ -129,7 +129,7 @@ Partial Public Class Form1
 
     Dim ScanSoftwareControl As Integer
 
-    Dim commonstartmenuPath As String
+    Dim commonProgramsPath As String
     Dim MediaPath As String
 
 #Region "Registry Cleaner Variables"

@@ -530,9 +530,9 @@ Partial Public Class Form1
         ' When typeCheck is no longer 0 after the read, 11 is stored instead of the folder that
         ' was read.
         If typeCheck = 0 Then
-            commonstartmenuPath = GetFolder
+            commonProgramsPath = GetFolder
         Else
-            commonstartmenuPath = CInt(11)
+            commonProgramsPath = CInt(11)
         End If
 
         ' The common folder is read before this stop check, so it is updated even when the scan is
