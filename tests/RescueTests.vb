@@ -5,6 +5,21 @@ Public Class RescueTests
     Private Const Run As String = "Software\Microsoft\Windows\CurrentVersion\Run"
 
     ''' <summary>
+    ''' Turns the start-up backups on (returning the setting it replaces), lists the start-up entries
+    ''' (tab 4) and checks only the test's Run value.
+    ''' </summary>
+    Private Shared Function CheckTheRunValueWithBackupsOn() As String
+        Dim backupSetting As String = SettingAPP(27)
+        SettingAPP(27) = "1"
+        App.Form1.TabControl1.SelectedIndex = 4
+        App.Form1.StartUPRunKeys()
+        For Each item As ListViewItem In App.Form1.ListView4.Items
+            item.Checked = (item.Text = "WinAppTestsRescue")
+        Next
+        Return backupSetting
+    End Function
+
+    ''' <summary>
     ''' The start-up manager deletes a checked Run value with a backup (tab 4, toolbar Delete);
     ''' Form16 lists it under "StartUp Manager" and Restore writes it back.
     ''' </summary>
@@ -14,13 +29,7 @@ Public Class RescueTests
         Dim backupSetting As String = Nothing
         Try
             App.Run(Sub()
-                        backupSetting = SettingAPP(27)
-                        SettingAPP(27) = "1"
-                        App.Form1.TabControl1.SelectedIndex = 4
-                        App.Form1.StartUPRunKeys()
-                        For Each item As ListViewItem In App.Form1.ListView4.Items
-                            item.Checked = (item.Text = "WinAppTestsRescue")
-                        Next
+                        backupSetting = CheckTheRunValueWithBackupsOn()
                         App.Form1.ToolStripButton1.PerformClick()
                     End Sub)
             Assert.Null(Registry.CurrentUser.OpenSubKey(Run).GetValue("WinAppTestsRescue"))
@@ -60,13 +69,7 @@ Public Class RescueTests
         Dim backupSetting As String = Nothing
         Try
             App.Run(Sub()
-                        backupSetting = SettingAPP(27)
-                        SettingAPP(27) = "1"
-                        App.Form1.TabControl1.SelectedIndex = 4
-                        App.Form1.StartUPRunKeys()
-                        For Each item As ListViewItem In App.Form1.ListView4.Items
-                            item.Checked = (item.Text = "WinAppTestsRescue")
-                        Next
+                        backupSetting = CheckTheRunValueWithBackupsOn()
                         App.Form1.BeginInvoke(New Action(AddressOf App.Form1.ToolStripButton1.PerformClick))
                     End Sub)
             Assert.True(App.WaitFor(Function()
