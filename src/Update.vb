@@ -230,8 +230,8 @@ Dim SplVals() As String
                 SplVals = Split(SplitVals(itf), "|")
                 If Len(Trim(SplVals(2))) > 1 AndAlso IsInsideAppPath(Trim(SplVals(0))) Then
                     If InitFileEX(AppPath & "\" & Trim(SplVals(0))) Then
-                        Dim MD6 As String = Trim(GetMD5Checksum(AppPath & "\" & Trim(SplVals(0))))
-                        If MD6 <> Trim(SplVals(2)) Then
+                        Dim LocalMD5 As String = Trim(GetMD5Checksum(AppPath & "\" & Trim(SplVals(0))))
+                        If LocalMD5 <> Trim(SplVals(2)) Then
                             If InStr(LCase(Trim(SplVals(0))), LCase("Dorretro Cleaner.exe")) And Not NeedUpdate=1 Then
                             ElseIf InStr(LCase(Trim(SplVals(0))), LCase("Config.set")) Then
                             ElseIf InStr(LCase(Trim(SplVals(0))), LCase("Uninstall.exe")) And Not NeedUpdate=1 Then
