@@ -48,8 +48,8 @@ Partial Public Class Form1
                 ' GetRegValue returns this marker string when the value is absent, and every read
                 ' treats the marker like a missing value.
                 If GetValue <> "vErrorV64/32_NoName" Then
-                    Dim ktotam As String = Trim(GetValue)
-                    If ktotam = "" Then
+                    Dim trimmedValue As String = Trim(GetValue)
+                    If trimmedValue = "" Then
                         PathOuns = ""
                     Else
                         PathOuns = GetValue
@@ -112,8 +112,8 @@ Partial Public Class Form1
             GetValue = GetRegValue(rkn, sKey, "DisplayName", iReturnErrorSelStorm)
             If iReturnErrorSelStorm = 0 Then
                 If GetValue <> "vErrorV64/32_NoName" Then
-                    Dim ktotam As String = Trim(GetValue)
-                    If ktotam = "" Then
+                    Dim trimmedValue As String = Trim(GetValue)
+                    If trimmedValue = "" Then
                         ' flagDesplayNaIme becomes 1 even for a blank DisplayName. It stays 0 only
                         ' when the value is missing or the read fails, and the product-id and
                         ' InstallShield name lookups below depend on that.
@@ -130,8 +130,8 @@ Partial Public Class Form1
             GetValue = GetRegValue(rkn, sKey, "Publisher", iReturnErrorSelStorm)
             If iReturnErrorSelStorm = 0 Then
                 If GetValue <> "vErrorV64/32_NoName" Then
-                    Dim ktotam As String = Trim(GetValue)
-                    If ktotam = "" Then
+                    Dim trimmedValue As String = Trim(GetValue)
+                    If trimmedValue = "" Then
                         Pabusher = ""
                     Else
                         Pabusher = GetValue
@@ -143,8 +143,8 @@ Partial Public Class Form1
             GetValue = GetRegValue(rkn, sKey, "EstimatedSize", iReturnErrorSelStorm)
             If iReturnErrorSelStorm = 0 Then
                 If GetValue <> "vErrorV64/32_NoName" Then
-                    Dim ktotam As String = Trim(GetValue)
-                    If ktotam = "" Then
+                    Dim trimmedValue As String = Trim(GetValue)
+                    If trimmedValue = "" Then
                         Ssize = ""
                     Else
                         Ssize = GetValue
@@ -156,8 +156,8 @@ Partial Public Class Form1
             GetValue = GetRegValue(rkn, sKey, "DisplayVersion", iReturnErrorSelStorm)
             If iReturnErrorSelStorm = 0 Then
                 If GetValue <> "vErrorV64/32_NoName" Then
-                    Dim ktotam As String = Trim(GetValue)
-                    If ktotam = "" Then
+                    Dim trimmedValue As String = Trim(GetValue)
+                    If trimmedValue = "" Then
                         Sversion = ""
                     Else
                         Sversion = GetValue
@@ -172,8 +172,8 @@ Partial Public Class Form1
             GetValue = GetRegValue(rkn, sKey, "InstallDate", iReturnErrorSelStorm)
             If iReturnErrorSelStorm = 0 Then
                 If GetValue <> "vErrorV64/32_NoName" Then
-                    Dim ktotam As String = Trim(GetValue)
-                    If ktotam = "" Then
+                    Dim trimmedValue As String = Trim(GetValue)
+                    If trimmedValue = "" Then
                         Sdate = (DateTime.ParseExact(RegAPI.GetLastTimeRegKey(rkn, sKey).Trim, "yyyy.M.d", Nothing))
                     Else
                         Sdate = (DateTime.ParseExact(GetValue.Trim, "yyyyMMdd", Nothing))
@@ -192,8 +192,8 @@ Partial Public Class Form1
             GetValue = GetRegValue(rkn, sKey, "SystemComponent", iReturnErrorSelStorm)
             If iReturnErrorSelStorm = 0 Then
                 If GetValue <> "vErrorV64/32_NoName" Then
-                    Dim ktotam As String = Trim(GetValue)
-                    If ktotam = "" Then
+                    Dim trimmedValue As String = Trim(GetValue)
+                    If trimmedValue = "" Then
                         sSybs = "0"
                     Else
                         sSybs = Trim(GetValue)
@@ -208,8 +208,8 @@ Partial Public Class Form1
                     GetValue = GetRegValue(rkn, sKey, "NoRemove", iReturnErrorSelStorm)
                     If iReturnErrorSelStorm = 0 Then
                         If GetValue <> "vErrorV64/32_NoName" Then
-                            Dim ktotam As String = Trim(GetValue)
-                            If ktotam = "" Then
+                            Dim trimmedValue As String = Trim(GetValue)
+                            If trimmedValue = "" Then
                                 sSybs = "0"
                             Else
                                 sSybs = Trim(GetValue)
@@ -225,8 +225,8 @@ Partial Public Class Form1
                 GetValue = GetRegValue(rkn, sKey, "ParentKeyName", iReturnErrorSelStorm)
                 If iReturnErrorSelStorm = 0 Then
                     If GetValue <> "vErrorV64/32_NoName" Then
-                        Dim ktotam As String = Trim(GetValue)
-                        If ktotam = "" Then
+                        Dim trimmedValue As String = Trim(GetValue)
+                        If trimmedValue = "" Then
                             sSybs = "0"
                         Else
                             sSybs = "1"
@@ -264,8 +264,8 @@ Partial Public Class Form1
                     GetValue = GetRegValue(Microsoft.Win32.RegistryHive.LocalMachine, FoundedKey, "DisplayName", iReturnErrorSelStorm)
                     If iReturnErrorSelStorm = 0 Then
                         If GetValue <> "vErrorV64/32_NoName" Then
-                            Dim ktotam As String = Trim(GetValue)
-                            If ktotam = "" Then
+                            Dim trimmedValue As String = Trim(GetValue)
+                            If trimmedValue = "" Then
                                 NaIme = LastKeyPath
                             Else
                                 NaIme = Trim(GetValue)
@@ -284,8 +284,8 @@ Partial Public Class Form1
                         GetValue = GetRegValue(rkn, sKey, "ProductGuid", iReturnErrorSelStorm)
                         If iReturnErrorSelStorm = 0 Then
                             If GetValue <> "vErrorV64/32_NoName" Then
-                                Dim ktotam As String = Trim(GetValue)
-                                If ktotam = "" Then
+                                Dim trimmedValue As String = Trim(GetValue)
+                                If trimmedValue = "" Then
                                 Else
                                     If InitFileEX(AllPaths(3) & "\InstallShield Installation Information\" & GetValue & "\Version.ini") = True Then
                                         NaIme = Trim(Iniwork.sGetINI(AllPaths(3) & "\InstallShield Installation Information\" & GetValue & "\Version.ini", "Version", "SoftwareFriendlyName", NaIme))

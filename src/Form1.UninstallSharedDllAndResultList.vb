@@ -522,27 +522,27 @@ Partial Public Class Form1
     End Sub
     Private Sub ListView1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListView1.ItemCheck
 
-        Dim SIOp12 As Integer
+        Dim MirrorKey As Integer
 
         ' Runs only while AutoScanErrListLoadCoplete is 0. e.CurrentValue is the state before the
         ' click, so a row going from checked to unchecked sets its mirror row to False, and the
         ' reverse sets it to True.
         If AutoScanErrListLoadCoplete = 0 Then
-            On Error GoTo SIOp11
+            On Error GoTo KeyLookupFailed
 
 
             ' Name holds the row's position at the time AddItem added it. The mirror row got the
             ' same Name, so the pair is matched by key even after ListView1 has been sorted.
-            SIOp12 = ListView1.Items(e.Index).Name
+            MirrorKey = ListView1.Items(e.Index).Name
 
             Select Case e.CurrentValue
                 Case CheckState.Checked
-                    AutoScanErrInitCheck.Items(AutoScanErrInitCheck.Items.IndexOfKey(SIOp12.ToString)).Checked = False
+                    AutoScanErrInitCheck.Items(AutoScanErrInitCheck.Items.IndexOfKey(MirrorKey.ToString)).Checked = False
 
 
                 Case CheckState.Unchecked
 
-                    AutoScanErrInitCheck.Items(AutoScanErrInitCheck.Items.IndexOfKey(SIOp12.ToString)).Checked = True
+                    AutoScanErrInitCheck.Items(AutoScanErrInitCheck.Items.IndexOfKey(MirrorKey.ToString)).Checked = True
 
             End Select
         End If
@@ -550,8 +550,8 @@ Partial Public Class Form1
         Exit Sub
 ' Reached when the key lookup raises. The stored number is then used as a plain position in the
 ' mirror list.
-SIOp11:
-        AutoScanErrInitCheck.Items(SIOp12).Checked = (e.NewValue = CheckState.Checked)
+KeyLookupFailed:
+        AutoScanErrInitCheck.Items(MirrorKey).Checked = (e.NewValue = CheckState.Checked)
     End Sub
 
 
