@@ -588,7 +588,6 @@ errhandler:
             vR0 = vR1.OpenSubKey(Key)
             If Not vR0 Is Nothing Then
                 output = vR0.GetValueKind(ValueName).ToString
-                vR0.Close()
 
             End If
         Catch ex As Exception

@@ -164,11 +164,9 @@ On Error Resume Next
     CurVerOriginal = ""
     LastVerOriginal = ""
     sc77 = SynchronizationContext.Current
-    If IsNothing(T77) Then
-        T77 = New Threading.Thread(AddressOf vThreads77)
-        T77.IsBackground = True
-        T77.Start()
-    End If
+    T77 = New Threading.Thread(AddressOf vThreads77)
+    T77.IsBackground = True
+    T77.Start()
 End Function
 Private Sub vThreads77(ByVal stateInfo As Object)
 On Error Resume Next

@@ -3,6 +3,9 @@ Imports System.Net
 Imports System.Reflection
 
 Public Class UpdateTests
+    ''' <summary>The update check's worker thread (Update.T77), Nothing while no check runs.</summary>
+    Private Shared ReadOnly CheckThread As FieldInfo = GetType(Form1).Assembly.GetType("WindowsApplication1.Update").GetField("T77", BindingFlags.NonPublic Or BindingFlags.Static)
+
     ''' <summary>
     ''' Serves the given files (name under download/UPD, contents) from the stand-in update server and
     ''' points the program's web requests at it, as http_proxy does in a run. It first lets the start's
@@ -10,8 +13,7 @@ Public Class UpdateTests
     ''' (ShowUPDwindow), so Timer8 opens no Form13 of its own. Dispose to undo.
     ''' </summary>
     Friend Shared Function Serve(ByVal files As Dictionary(Of String, Byte())) As IDisposable
-        Dim startCheck As FieldInfo = GetType(Form1).Assembly.GetType("WindowsApplication1.Update").GetField("T77", BindingFlags.NonPublic Or BindingFlags.Static)
-        App.WaitFor(Function() Not App.Form1.Timer7.Enabled AndAlso startCheck.GetValue(Nothing) Is Nothing)
+        App.WaitFor(Function() Not App.Form1.Timer7.Enabled AndAlso CheckThread.GetValue(Nothing) Is Nothing)
         ShowUPDwindow = 1
         Dim root As String = Path.Combine(Path.GetTempPath(), "UpdateTestsRoot")
         If Directory.Exists(root) Then Directory.Delete(root, True)
@@ -89,8 +91,7 @@ Public Class UpdateTests
     Public Sub CheckTakesNoOlderVersionForAnUpdate()
         Using Serve(New Dictionary(Of String, Byte()) From {{"LastVer.txt", Utf16("5.0.10.0")}, {"LastVerNews.txt", Utf16("news")}, {"LastVerFile.txt", Utf16("UpdTest.txt|1 Kb|00")}})
             App.Run(Sub() StartCheckUpdate())
-            Dim check As FieldInfo = GetType(Form1).Assembly.GetType("WindowsApplication1.Update").GetField("T77", BindingFlags.NonPublic Or BindingFlags.Static)
-            Assert.True(App.WaitFor(Function() check.GetValue(Nothing) Is Nothing))
+            Assert.True(App.WaitFor(Function() CheckThread.GetValue(Nothing) Is Nothing))
             Assert.Equal("5.0.10.0", LastVerOriginal)
             Assert.Equal(0, NeedUPD)
         End Using
