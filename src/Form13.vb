@@ -304,6 +304,8 @@ Public Class Form13
 
             'Начинаем закачку:
             For q = 0 To UBound(FileListToDownload)
+                ' A failed file ends the update (DownloadComplete has shown it), so later files keep their copies.
+                If ErrDownload = 1 Then Exit For
                 If FileListToDownload(q) = "No_init_file_size" Then Continue For
 
                 'Здесь мы смотрим - файл Dorretro Cleaner.exe не заменяется в данном обновлении, если заменяется, то поднимаем переменную заменяется и сначала скачиваем его во временный файл, затем переименовываем

@@ -135,8 +135,8 @@ errhandler:
 
     Public Function StrPtr(ByVal str As String) As Long
         Dim h As Runtime.InteropServices.GCHandle = Runtime.InteropServices.GCHandle.Alloc(str, Runtime.InteropServices.GCHandleType.Pinned)
+        ' The pin is kept, so the string does not move and the address stays valid after return.
         StrPtr = CType(h.AddrOfPinnedObject(), Long)
-        h.Free()
     End Function
     Public CurUserSid As String
     Public CurAutoOperation As Integer

@@ -198,6 +198,7 @@ Public Class VReg
             ' Pumps the message queue once per subkey so the form keeps repainting and a
             ' StopSearch call from the UI can run.
             System.Windows.Forms.Application.DoEvents()
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             ' Paths stay relative to the hive. With sSubKey "" the child is "Software", and the
@@ -213,6 +214,8 @@ Public Class VReg
                 If CheckMatching(sKey) Then RaiseEvent SearchFound(RootKeyName(lKeyRoot), vNextKey, "*", "*", FOUND_WHERE.FOUND_IN_KEY_NAME, "Key")
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' Now go through all the values for the subkey
             For Each sValName In vTest.GetValueNames
 
@@ -386,6 +389,7 @@ Public Class VReg
 
             If lStopSearch Then Exit Sub
             System.Windows.Forms.Application.DoEvents()
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             If sSubKey <> "" Then
@@ -398,6 +402,8 @@ Public Class VReg
                 If CheckMatching(sKey) Then RaiseEvent SearchFound(RootKeyName(lKeyRoot), vNextKey, "*", "*", FOUND_WHERE.FOUND_IN_KEY_NAME, "Key")
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' Now go through all the values for the subkey
 
             For Each sValName In vTest.GetValueNames
@@ -536,6 +542,7 @@ Public Class VReg
 
             If lStopSearch Then Exit Sub
             System.Windows.Forms.Application.DoEvents()
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             If sSubKey <> "" Then
@@ -548,6 +555,8 @@ Public Class VReg
                 If CheckMatching(sKey) Then RaiseEvent SearchFound(RootKeyName(lKeyRoot), vNextKey, "*", "*", FOUND_WHERE.FOUND_IN_KEY_NAME, "Key")
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' Now go through all the values for the subkey
             For Each sValName In vTest.GetValueNames
                 If lStopSearch Then Exit Sub
@@ -663,6 +672,7 @@ Public Class VReg
 
             If lStopSearch Then Exit Sub
             System.Windows.Forms.Application.DoEvents()
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             If sSubKey <> "" Then
@@ -677,6 +687,8 @@ Public Class VReg
                 End If
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' When neither names nor data are wanted, the values of this subkey are not even
             ' listed.
             If (ScName) Or (ScVal) Then
@@ -909,6 +921,7 @@ Public Class VReg
             sKey = sKeyNames(lK1)
             If lStopSearch Then Exit Sub
             System.Windows.Forms.Application.DoEvents()
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             If sSubKey <> "" Then
@@ -921,6 +934,8 @@ Public Class VReg
                 If CheckMatching(sKey) Then RaiseEvent SearchFound(RootKeyName(lKeyRoot), vNextKey, "*", "*", FOUND_WHERE.FOUND_IN_KEY_NAME, "Key")
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' Now go through all the values for the subkey
 
             For Each sValName In vTest.GetValueNames
@@ -1061,6 +1076,7 @@ Public Class VReg
             If lStopSearch Then Exit Sub
             System.Windows.Forms.Application.DoEvents()
 
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             If sSubKey <> "" Then
@@ -1073,6 +1089,8 @@ Public Class VReg
                 If CheckMatching(sKey) Then RaiseEvent SearchFound(RootKeyName(lKeyRoot), vNextKey, "*", "*", FOUND_WHERE.FOUND_IN_KEY_NAME, "Key")
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' Now go through all the values for the subkey
 
             For Each sValName In vTest.GetValueNames
@@ -1214,6 +1232,7 @@ Public Class VReg
             If lStopSearch Then Exit Sub
             System.Windows.Forms.Application.DoEvents()
 
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             If sSubKey <> "" Then
@@ -1226,6 +1245,8 @@ Public Class VReg
                 If CheckMatching(sKey) Then RaiseEvent SearchFound(RootKeyName(lKeyRoot), vNextKey, "*", "*", FOUND_WHERE.FOUND_IN_KEY_NAME, "Key")
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' Now go through all the values for the subkey
 
             For Each sValName In vTest.GetValueNames
@@ -1370,6 +1391,7 @@ Public Class VReg
             If lStopSearch Then Exit Sub
             System.Windows.Forms.Application.DoEvents()
 
+            vTest = Nothing
             vTest = vCon.OpenSubKey(sKey)
 
             If sSubKey <> "" Then
@@ -1382,6 +1404,8 @@ Public Class VReg
                 If CheckMatching(sKey) Then RaiseEvent SearchFound(RootKeyName(lKeyRoot), vNextKey, "*", "*", FOUND_WHERE.FOUND_IN_KEY_NAME, "Key")
             End If
 
+            ' A subkey that cannot be opened has no values to test here, and none to walk below.
+            If vTest Is Nothing Then Continue For
             ' Now go through all the values for the subkey
 
             For Each sValName In vTest.GetValueNames

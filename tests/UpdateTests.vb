@@ -98,6 +98,46 @@ Public Class UpdateTests
     End Sub
 
     ''' <summary>
+    ''' "Update now" with two files, the first of which the server loses between the size check and its
+    ''' download: the failed file gets its old copy back and the update stops there, so the second file
+    ''' keeps its copy and no .old is left beside it.
+    ''' </summary>
+    <Fact>
+    Public Sub UpdateStopsAtAFileThatFailsToDownload()
+        Dim bad As String = Path.Combine(AppPath(), "UpdBad.txt")
+        Dim good As String = Path.Combine(AppPath(), "UpdGood.txt")
+        File.WriteAllText(bad, "old bad")
+        File.WriteAllText(good, "old good")
+        Dim field As Func(Of String, FieldInfo) = Function(name) GetType(Form13).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic)
+        Using Serve(New Dictionary(Of String, Byte()) From {{"UpdBad.txt.update", {1, 2, 3}}, {"UpdGood.txt.update", {4, 5, 6}}})
+            FormUPDloadType = 0
+            NeedUPD = 1
+            Update.items.Clear()
+            Update.items.Add(New ListViewItem("UpdBad.txt"))
+            Update.items.Add(New ListViewItem("UpdGood.txt"))
+            Dim f As Form13 = App.Run(Function() Global.WindowsApplication1.My.MyProject.Forms.Form13)
+            ' The downloads wait for this thread after the size check, and the served file is gone by then.
+            App.Run(Sub()
+                        f.Show()
+                        ClickUpdateNow(f)
+                        Dim limit As Date = Now.AddSeconds(30)
+                        Do While CLng(field("AllFileSizeWeb").GetValue(f)) < 6 AndAlso Now < limit
+                            Threading.Thread.Sleep(50)
+                        Loop
+                        File.Delete(Path.Combine(Path.GetTempPath(), "UpdateTestsRoot", "download", "UPD", "UpdBad.txt.update"))
+                    End Sub)
+            Dim ended As Boolean = App.WaitFor(Function() field("T771").GetValue(f) Is Nothing, 30)
+            App.Run(Sub() f.Dispose())
+            Dim seen As String() = {File.ReadAllText(bad), File.ReadAllText(good), File.Exists(good & ".old").ToString()}
+            For Each name In {bad, bad & ".old", good, good & ".old"}
+                File.Delete(name)
+            Next
+            Assert.True(ended)
+            Assert.Equal({"old bad", "old good", "False"}, seen)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' An update carrying the program's own file, as the program's own process runs it (the helper is
     ''' started under the program's file name): the new file stands under the program's name and the
     ''' running one is kept as .exe.old.
