@@ -5,6 +5,8 @@ Imports System.Reflection
 Public Class UpdateTests
     ''' <summary>The update check's worker thread (Update.T77), Nothing while no check runs.</summary>
     Private Shared ReadOnly CheckThread As FieldInfo = GetType(Form1).Assembly.GetType("WindowsApplication1.Update").GetField("T77", BindingFlags.NonPublic Or BindingFlags.Static)
+    ''' <summary>The stand-in server's folder: Serve fills it, and its download/UPD files are what is served.</summary>
+    Private Shared ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "UpdateTestsRoot")
 
     ''' <summary>
     ''' Serves the given files (name under download/UPD, contents) from the stand-in update server and
@@ -15,19 +17,18 @@ Public Class UpdateTests
     Friend Shared Function Serve(ByVal files As Dictionary(Of String, Byte())) As IDisposable
         App.WaitFor(Function() Not App.Form1.Timer7.Enabled AndAlso CheckThread.GetValue(Nothing) Is Nothing)
         ShowUPDwindow = 1
-        Dim root As String = Path.Combine(Path.GetTempPath(), "UpdateTestsRoot")
-        If Directory.Exists(root) Then Directory.Delete(root, True)
-        Directory.CreateDirectory(Path.Combine(root, "download", "UPD"))
+        If Directory.Exists(Root) Then Directory.Delete(Root, True)
+        Directory.CreateDirectory(Path.Combine(Root, "download", "UPD"))
         For Each f In files
-            File.WriteAllBytes(Path.Combine(root, "download", "UPD", f.Key), f.Value)
+            File.WriteAllBytes(Path.Combine(Root, "download", "UPD", f.Key), f.Value)
         Next
-        Dim server As Sockets.TcpListener = UpdateServer.Start(root, 0)
+        Dim server As Sockets.TcpListener = UpdateServer.Start(Root, 0)
         Dim before As IWebProxy = WebRequest.DefaultWebProxy
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(server.LocalEndpoint, IPEndPoint).Port & "/")
         Return New Undo(Sub()
                             WebRequest.DefaultWebProxy = before
                             server.Stop()
-                            Directory.Delete(root, True)
+                            Directory.Delete(Root, True)
                             ShowUPDwindow = 0
                         End Sub)
     End Function
@@ -124,7 +125,7 @@ Public Class UpdateTests
                         Do While CLng(field("AllFileSizeWeb").GetValue(f)) < 6 AndAlso Now < limit
                             Threading.Thread.Sleep(50)
                         Loop
-                        File.Delete(Path.Combine(Path.GetTempPath(), "UpdateTestsRoot", "download", "UPD", "UpdBad.txt.update"))
+                        File.Delete(Path.Combine(Root, "download", "UPD", "UpdBad.txt.update"))
                     End Sub)
             Dim ended As Boolean = App.WaitFor(Function() field("T771").GetValue(f) Is Nothing, 30)
             App.Run(Sub() f.Dispose())
